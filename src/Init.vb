@@ -501,6 +501,7 @@ Module Init
         MiriDex.Left = regnameUF.GetValue("MainFormLeft", 10)
         ' -1 is returned only when no Language value is stored yet, and it marks that case.
         lang = regnameUF.GetValue("Language", -1)
+        If lang < 0 Then deflang = IIf(RegistryCountry() = "de", 2, 1)
         If lang < 0 Then lang = deflang
         MiriDex.Label31.Text = regnameUF.GetValue("EXIFlocation", "???")
         ' A stored location shorter than 4 characters is replaced by the "???" placeholder, the

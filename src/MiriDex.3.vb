@@ -20,7 +20,7 @@ Partial Public Class MiriDex
 
         ' Relative names such as exifbat and exiflog resolve in this folder after ChDir. ChDrive
         ' is needed because ChDir does not change the drive. Both are restored on close.
-        tempdir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & "\MiriDex"
+        tempdir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & IO.Path.DirectorySeparatorChar & "MiriDex"
         If Not Directory.Exists(tempdir) Then
             MkDir(tempdir)
         End If

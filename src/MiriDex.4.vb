@@ -199,6 +199,14 @@ Partial Public Class MiriDex
             If FileIO.FileSystem.FileExists(exiflog) Then Kill(exiflog)
             If FileIO.FileSystem.FileExists(foppp) Then Kill(foppp)
         End If
+        If CheckDelOrig.Checked Then
+            ' The source goes only once ExifTool has made the new file from it.
+            For i = 1 To 300
+                If FileIO.FileSystem.FileExists(foto) Then Exit For
+                Thread.Sleep(100)
+            Next
+            If FileIO.FileSystem.FileExists(foto) Then Kill(fo)
+        End If
         Enabled = True
         ErrorPanel.Visible = False
         TabControl.Visible = True

@@ -356,8 +356,8 @@ Partial Public Class MiriDex
     End Sub
 
     Private Sub MiriDex_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' DirectCast throws unless the Closing arguments are FormClosingEventArgs.
-        PanoExif_FormClosing(sender, DirectCast(e, System.Windows.Forms.FormClosingEventArgs))
+        ' Mono passes a plain CancelEventArgs here; TryCast hands on Nothing then.
+        PanoExif_FormClosing(sender, TryCast(e, System.Windows.Forms.FormClosingEventArgs))
     End Sub
 
 #End Region
