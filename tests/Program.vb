@@ -5,7 +5,25 @@
 
 Module Program
     Public App As Global.PanoExif.My.MyApplication
+    ' One UI thread runs every start in turn, and a timer on it runs the tests' calls there:
+    ' Mono's Control.Invoke at times runs a call on the calling thread, whose default
+    ' instances are other forms.
+    Private ReadOnly starts As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly calls As New Concurrent.ConcurrentQueue(Of UiCall)
     Private uiThread As Threading.Thread
+    Private ReadOnly ended As New Threading.AutoResetEvent(False)
+
+    Public Class UiCall
+        Public Work As Action
+        Public Err As Exception
+        Public ReadOnly Done As New Threading.ManualResetEventSlim()
+
+        ''' <summary>Waits for the call and hands on what it threw.</summary>
+        Public Sub Wait()
+            If Not Done.Wait(180000) Then Throw New TimeoutException("no answer from the UI thread")
+            If Err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Err).Throw()
+        End Sub
+    End Class
 
     ''' <summary>Starts the program anew; clean drops the stored settings first.</summary>
     Public Sub Start(Optional ByVal locale As String = "en_US.UTF-8", Optional ByVal clean As Boolean = True)
@@ -15,24 +33,45 @@ Module Program
         ' A new process would start with the module's first values.
         GetType(Init).TypeInitializer.Invoke(Nothing, Nothing)
         Init.Flag = Nothing
+        If uiThread Is Nothing Then
+            uiThread = New Threading.Thread(AddressOf UiLoop) With {.IsBackground = True}
+            uiThread.SetApartmentState(Threading.ApartmentState.STA)
+            uiThread.Start()
+        End If
         Dim a As New Global.PanoExif.My.MyApplication()
-        uiThread = New Threading.Thread(Sub() a.Run(New String() {}))
-        uiThread.SetApartmentState(Threading.ApartmentState.STA)
-        uiThread.Start()
-        For i = 1 To 600
-            ' Load has filled the texts.
-            If Init.msg(0, 0) IsNot Nothing Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
+        starts.Add(Sub()
+                       a.Run(New String() {})
+                       ended.Set()
+                   End Sub)
         App = a
-        Ui(Sub() Application.DoEvents())
+        ' The timer runs calls only from the message loop, so Load is over by then.
+        Ui(Sub() Assert.EndsWith(Init.version, Main.Text))
+    End Sub
+
+    Private Sub UiLoop()
+        Dim t As New Timer() With {.Interval = 20}
+        AddHandler t.Tick, Sub()
+                               Dim c As UiCall = Nothing
+                               While calls.TryDequeue(c)
+                                   Try
+                                       c.Work()
+                                   Catch ex As Exception
+                                       c.Err = ex
+                                   End Try
+                                   c.Done.Set()
+                               End While
+                           End Sub
+        t.Start()
+        For Each run In starts.GetConsumingEnumerable()
+            run()
+        Next
     End Sub
 
     ''' <summary>Closes the main window as a user does, which ends the program.</summary>
     Public Sub Quit()
         If App Is Nothing Then Return
-        If uiThread.IsAlive Then Main.BeginInvoke(New Action(Sub() Main.Close()))
-        uiThread.Join(30000)
+        Post(Sub() Main.Close())
+        ended.WaitOne(30000)
         App = Nothing
     End Sub
 
@@ -42,21 +81,30 @@ Module Program
         End Get
     End Property
 
-    Public Sub Ui(ByVal action As Action)
-        Main.Invoke(action)
+    ''' <summary>Runs work on the UI thread without waiting for it.</summary>
+    Public Function Post(ByVal work As Action) As UiCall
+        Dim c As New UiCall With {.Work = work}
+        calls.Enqueue(c)
+        Return c
+    End Function
+
+    Public Sub Ui(ByVal work As Action)
+        Post(work).Wait()
     End Sub
 
     Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
-        Return CType(Main.Invoke(f), T)
+        Dim r As T
+        Ui(Sub() r = f())
+        Return r
     End Function
 
-    ''' <summary>Runs action, which opens a file dialog, and types path into that dialog.</summary>
-    Public Sub Answer(ByVal action As Action, ByVal path As String)
-        Dim r = Main.BeginInvoke(action)
+    ''' <summary>Runs work, which opens a file dialog, and types path into that dialog.</summary>
+    Public Sub Answer(ByVal work As Action, ByVal path As String)
+        Dim c = Post(work)
         Threading.Thread.Sleep(2000)
         Xdo("type --delay 20 """ & path & """")
         Xdo("key Return")
-        Main.EndInvoke(r)
+        c.Wait()
     End Sub
 
     Private Sub Xdo(ByVal args As String)
@@ -105,6 +153,26 @@ Module Program
             b.Save(path, If(path.EndsWith(".jpg"), Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Png))
         End Using
         Return path
+    End Function
+
+    ''' <summary>Runs the machine's ExifTool and returns what it prints.</summary>
+    Public Function ExifTool(ByVal ParamArray args As String()) As String
+        Dim i = New ProcessStartInfo("exiftool", String.Join(" ", args.Select(Function(a) """" & a & """"))) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Process.Start(i)
+            Dim o = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return o
+        End Using
+    End Function
+
+    ''' <summary>Waits up to 30 s for a file that ExifTool makes in the background.</summary>
+    Public Function Made(ByVal path As String) As Boolean
+        For i = 1 To 300
+            If IO.File.Exists(path) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(300)
+        Return IO.File.Exists(path)
     End Function
 
     ''' <summary>Loads a panorama as "select Panorama source" does once its dialog is answered.</summary>

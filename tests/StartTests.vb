@@ -86,11 +86,10 @@ Public Class StartTests
         Start()
         Ui(Sub()
                Choose(7)
-               ' Typing into a field and leaving it, as a user does.
+               ' Leaving a field after typing into it.
                Dim type = Sub(t As TextBox, v As String)
-                              t.Focus()
                               t.Text = v
-                              Main.ListLanguage.Focus()
+                              GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
                           End Sub
                type(Main.TextBox86, "45")
                Assert.Equal("44", Main.TextBox86.Text)
