@@ -288,12 +288,11 @@ Partial Public Class MiriDex
     'Abspeichern und Reset beim Tabwechsel
     '-------------------------------------
     Sub TabChange()
-        ' Saved changes on tabs 1, 2, 3 and 5 are committed before the tab's reset throws away the
-        ' working copy.
+        ' Saved changes on tabs 1, 2 and 3 are committed before the tab's reset throws away the
+        ' working copy; the Blur tab's OK commits its own.
         If flag.change = "SAVE" And flag.currtab = 1 Then nextbitmap()
         If flag.change = "SAVE" And flag.currtab = 2 Then nextbitmap()
         If flag.change = "SAVE" And flag.currtab = 3 Then nextbitmap()
-        If flag.change = "SAVE" And flag.currtab = 5 Then nextbitmap()
         If TabControl.SelectedTab.Name = "Tab8" Then
             ToDoList.Items.Clear()
             Dim todo As String, Ti As Integer = 0

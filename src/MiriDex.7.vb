@@ -72,8 +72,10 @@ Partial Public Class MiriDex
         If Flag.change = "SAVE" Then
 
             ' After a committed blur, step back one bitmap and copy the earlier image over it, so
-            ' the blur result is dropped. wmapz must be at least 2 here.
+            ' the blur result and its recorded step are dropped. wmapz must be at least 2 here.
             wmapz = wmapz - 1
+            history(wmapz).td = ""
+            history(0).ro = wmapz - 1
             Using canvas4 As Graphics = Graphics.FromImage(WorkMap(wmapz))
                 canvas4.DrawImage(WorkMap(wmapz - 1), 0, 0)
             End Using
