@@ -860,8 +860,6 @@ Public Class Korr
             g.DrawImage(LoadImage, aa)
             g.Flush()
         End Using
-        pa0.Save("c:\temp\zmap.png")
-        Stop
 
         ' The counter goes up first, so slot back(0).x holds the newest step.
         KorrZahl(1)

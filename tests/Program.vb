@@ -41,6 +41,10 @@ Module Program
         Dim a As New Global.PanoExif.My.MyApplication()
         starts.Add(Sub()
                        a.Run(New String() {})
+                       ' The process would end here, and with it every other window.
+                       For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                           f.Dispose()
+                       Next
                        ended.Set()
                    End Sub)
         App = a
