@@ -120,7 +120,7 @@ Module Program
     ''' <summary>Raises a mouse event ("Down", "Move", "Up", "Wheel") on a control as a user makes it.</summary>
     Public Sub Mouse(ByVal c As Control, ByVal what As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal delta As Integer = 0)
         Dim b = If(what = "Move" Or what = "Wheel", MouseButtons.None, MouseButtons.Left)
-        GetType(Control).GetMethod("OnMouse" & what, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(b, 1, x, y, delta)})
+        Raise(c, "OnMouse" & what, New MouseEventArgs(b, 1, x, y, delta))
     End Sub
 
     ''' <summary>Drags from one point to another in steps, as a user does.</summary>
@@ -133,9 +133,14 @@ Module Program
         Mouse(c, "Up", x1, y1)
     End Sub
 
+    ''' <summary>Raises an event of a control through its protected On... method, as Windows Forms does.</summary>
+    Public Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
     ''' <summary>Raises a click on a control as a user's click does.</summary>
     Public Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        Raise(c, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>Clicks a tab of the main window: the tab is selected, then the click is raised.</summary>
@@ -190,6 +195,6 @@ Module Program
     ''' <summary>Moves a track bar to value as a user's scroll does.</summary>
     Public Sub Scroll(ByVal t As TrackBar, ByVal value As Integer)
         t.Value = value
-        GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+        Raise(t, "OnScroll", EventArgs.Empty)
     End Sub
 End Module

@@ -89,7 +89,7 @@ Public Class StartTests
                ' Leaving a field after typing into it.
                Dim type = Sub(t As TextBox, v As String)
                               t.Text = v
-                              GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {EventArgs.Empty})
+                              Raise(t, "OnLostFocus", EventArgs.Empty)
                           End Sub
                type(Main.TextBox86, "45")
                Assert.Equal("44", Main.TextBox86.Text)
