@@ -177,7 +177,7 @@ pr:
             If s1 = "GPS Latitude" Then TextBox7.Text = s2
             If s1 = "GPS Longitude Ref" Then TextBox8.Text = s2
             If s1 = "GPS Longitude" Then TextBox9.Text = s2
-            If s1 = "GPS AltitudeRef" Then TextBox11.Text = s2
+            If s1 = "GPS Altitude Ref" Then TextBox11.Text = s2
             If s1 = "GPS Altitude" Then TextBox12.Text = s2
             If s1 = "Create Date" Then
                 ' z2 is the 1-based position of the first space. The text before it goes to

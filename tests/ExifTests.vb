@@ -24,13 +24,13 @@ Public Class ExifTests
     <Fact>
     Public Sub ReadExifFillsTheFieldsFromExifTool()
         Dim cam = Picture("cam.jpg", 64, 48, Sub(g) g.Clear(Color.Gray))
-        ExifTool("-q", "-overwrite_original", "-Make=Canon", "-Model=EOS 5D", "-GPSLatitude=48.5", "-GPSLatitudeRef=N", "-GPSLongitude=11.25", "-GPSLongitudeRef=W", "-GPSAltitude=520", "-CreateDate=2024:05:01 12:34:56", "-ImageDescription=Alps", cam)
+        ExifTool("-q", "-overwrite_original", "-Make=Canon", "-Model=EOS 5D", "-GPSLatitude=48.5", "-GPSLatitudeRef=N", "-GPSLongitude=11.25", "-GPSLongitudeRef=W", "-GPSAltitude=520", "-GPSAltitudeRef=0", "-CreateDate=2024:05:01 12:34:56", "-ImageDescription=Alps", cam)
         Start()
         Ui(Sub() Main.Label31.Text = "/usr/bin/exiftool")
         Answer(Sub() Main.Button1.PerformClick(), cam)
         Ui(Sub()
-               Assert.Equal({"Canon", "EOS 5D", "North", "48 deg 30' 0.00"" N", "West", "11 deg 15' 0.00"" W", "520 m", "2024:05:01", "12:34:56", "Alps"},
-                            {Main.TextBox1.Text, Main.TextBox2.Text, Main.TextBox6.Text, Main.TextBox7.Text, Main.TextBox8.Text, Main.TextBox9.Text, Main.TextBox12.Text, Main.TextBox13.Text, Main.TextBox14.Text, Main.TextBox15b.Text})
+               Assert.Equal({"Canon", "EOS 5D", "North", "48 deg 30' 0.00"" N", "West", "11 deg 15' 0.00"" W", "Above Sea Level", "520 m Above Sea Level", "2024:05:01", "12:34:56", "Alps"},
+                            {Main.TextBox1.Text, Main.TextBox2.Text, Main.TextBox6.Text, Main.TextBox7.Text, Main.TextBox8.Text, Main.TextBox9.Text, Main.TextBox11.Text, Main.TextBox12.Text, Main.TextBox13.Text, Main.TextBox14.Text, Main.TextBox15b.Text})
                Assert.Equal({"ü", "ï"}, {Main.Todo1.Text, Main.Todo2.Text})
            End Sub)
     End Sub
