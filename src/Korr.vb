@@ -443,7 +443,7 @@ Public Class Korr
     End Sub
 
     Private Sub KorrPic_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles KorrPic.MouseDown
-        If e.Button = Windows.Forms.MouseButtons.Right Then Stop : Exit Sub
+        If e.Button = Windows.Forms.MouseButtons.Right Then Exit Sub
         ' Press position plus a copy of the frame and scroll values; MouseMove works from these.
         ms.cx = e.X
         ms.cy = e.Y
@@ -549,14 +549,14 @@ Public Class Korr
     End Function
     ''' <summary>
     ''' True when m lies within d of segment a–e. Endpoints are ordered by X first, and m must fall
-    ''' inside their X span.
+    ''' inside their X span widened by d.
     ''' </summary>
     Function touch(ByVal a1 As PointF, ByVal e1 As PointF, ByVal m As PointF, ByVal d As Integer) As Boolean
         Dim a, e As PointF
         a = a1 : e = e1
         If a.X > e.X Then a = e1 : e = a1
-        If m.X < a.X Then Return False
-        If m.X > e.X Then Return False
+        If m.X < a.X - d Then Return False
+        If m.X > e.X + d Then Return False
         If Abstand(a, e, m) > d Then Return False
         Return True
     End Function
@@ -860,7 +860,13 @@ Public Class Korr
             g.DrawImage(LoadImage, aa)
             g.Flush()
         End Using
+        pa0.Dispose()
 
+        ' With all 100 slots in use the oldest step is dropped, so the newest 100 stay undoable.
+        If back(0).x = 100 Then
+            Array.Copy(back, 2, back, 1, 99)
+            KorrZahl(-1)
+        End If
         ' The counter goes up first, so slot back(0).x holds the newest step.
         KorrZahl(1)
         zt = back(0).x
@@ -891,7 +897,9 @@ Public Class Korr
                 z.r2 = ko.un - ko.ro + z.di
                 z.q1 = z.l1
                 z.q2 = z.l2
-                g.DrawImage(verzerrV(LoadImage, z), ko.li, ko.ro, z.ww, z.hh)
+                Using zb As Bitmap = verzerrV(LoadImage, z)
+                    g.DrawImage(zb, ko.li, ko.ro, z.ww, z.hh)
+                End Using
             End If
             ' Right half mirrored: the re edge stays and the mi edge, now on the left, moves by
             ' kr.
@@ -907,7 +915,9 @@ Public Class Korr
                 z.l2 = ko.un - ko.ro + z.di
                 z.q1 = z.r1
                 z.q2 = z.r2
-                g.DrawImage(verzerrV(LoadImage, z), ko.mi, ko.ro, z.ww, z.hh)
+                Using zb As Bitmap = verzerrV(LoadImage, z)
+                    g.DrawImage(zb, ko.mi, ko.ro, z.ww, z.hh)
+                End Using
             End If
             KorrPaint()
         End Using
@@ -961,8 +971,8 @@ Public Class Korr
         b = a.Substring(x)
         a = a.Substring(0, x - 1) + "_bak." + b
         ' The current file is renamed to the backup first, then the image is written under the
-        ' original name.
-        Rename(fo, a)
+        ' original name. A backup made by an earlier save is kept.
+        If Not FileIO.FileSystem.FileExists(a) Then Rename(fo, a)
         LoadImage.Save(fo)
         Button9.Enabled = False
     End Sub

@@ -98,6 +98,18 @@ Public Class KorrTests
                K.Button6.PerformClick()
                Assert.Equal("0 / 100", K.KorrCount.Text)
                Assert.Equal(0, diff(before, New Bitmap(Init.LoadImage), 0, 1999, 0, 999))
+               ' Past 100 corrections the oldest can no longer be undone; the newest still can.
+               For i = 1 To 101
+                   Bend()
+                   K.Button5.PerformClick()
+               Next
+               Assert.Equal("100 / 100", K.KorrCount.Text)
+               Dim last As New Bitmap(Init.LoadImage)
+               Bend()
+               K.Button5.PerformClick()
+               K.Button6.PerformClick()
+               Assert.Equal("99 / 100", K.KorrCount.Text)
+               Assert.Equal(0, diff(last, New Bitmap(Init.LoadImage), 0, 1999, 0, 999))
            End Sub)
     End Sub
 
@@ -119,6 +131,15 @@ Public Class KorrTests
             Dim far = Function(a As Bitmap, b As Bitmap) Enumerable.Range(300, 400).Average(Function(y) Math.Abs(0 + a.GetPixel(1010, y).B - b.GetPixel(1010, y).B))
             Assert.True(far(saved, bent) * 3 < far(saved, original), far(saved, bent) & " / " & far(saved, original))
         End Using
+        ' Saving again writes the new bend and keeps the first backup.
+        Dim first = IO.File.ReadAllBytes(path)
+        Ui(Sub()
+               Bend()
+               K.Button5.PerformClick()
+               K.Button9.PerformClick()
+           End Sub)
+        Assert.NotEqual(first, IO.File.ReadAllBytes(path))
+        Assert.Equal(old, IO.File.ReadAllBytes(path.Replace(".jpg", "_bak.jpg")))
     End Sub
 
     <Fact>
