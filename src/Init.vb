@@ -444,10 +444,11 @@ Module Init
                 flg = True
             End If
         Next
+        regnameUF.Close()
         subKey = subKey & "\" & name
         ' An existing key is left untouched, so settings saved earlier survive this call.
         If Not flg Then
-            regnameGF.CreateSubKey(subKey)
+            regnameGF.CreateSubKey(subKey).Close()
         End If
         regnameUF = regnameGF.OpenSubKey(subKey)
         flg = False
@@ -456,9 +457,10 @@ Module Init
                 flg = True
             End If
         Next
+        regnameUF.Close()
         subKey = subKey & "\" & prog
         If Not flg Then
-            regnameGF.CreateSubKey(subKey)
+            regnameGF.CreateSubKey(subKey).Close()
         End If
         regnameGF.Close()
     End Sub
@@ -474,6 +476,7 @@ Module Init
         regnameGF = Microsoft.Win32.Registry.CurrentUser
         regnameUF = regnameGF.OpenSubKey(subKey)
         Country = regnameUF.GetValue("LocaleName")
+        regnameUF.Close()
         regnameGF.Close()
         ' Returns the first two letters of LocaleName in lower case; for example "de-DE" gives
         ' "de".

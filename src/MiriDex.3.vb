@@ -161,6 +161,10 @@ pr:
         On Error GoTo 0
 
         Dim fulstring, s1, s2 As String, z2 As Integer
+        ' The fields are emptied first, so a tag the new file lacks keeps no earlier file's value.
+        For Each t As TextBox In {TextBox1, TextBox2, TextBox6, TextBox7, TextBox8, TextBox9, TextBox11, TextBox12, TextBox13, TextBox14, TextBox15b}
+            t.Text = ""
+        Next
         While Not EOF(1)
             fulstring = LineInput(1)
             ' The colon column is taken from the first line only, so every line must have its
@@ -284,7 +288,9 @@ pr:
         LabelZN.Text = fina(fo, 0)
         StatusFile.Text = fo
 
-        ' Image.FromFile keeps the file open for as long as LoadImage holds the image.
+        ' Image.FromFile keeps the file open for as long as LoadImage holds the image, so the
+        ' previous image is released first.
+        If LoadImage IsNot Nothing Then LoadImage.Dispose()
         LoadImage = Image.FromFile(fo)
 
         load3()

@@ -160,6 +160,8 @@ Partial Public Class MiriDex
         Next
         ' zum Abschluß speichern
         bmp.Save(foppp, ArrImgEnc(1), EncPar)
+        bbmp.Dispose()
+        bmp.Dispose()
 
         ' Exiftool - Eintrag von Exifwerten
         exewo = gf(exiftool) & " "
@@ -181,16 +183,15 @@ Partial Public Class MiriDex
             exewo &= "-rights=" & gf("This work is licensed to the public under the Creative Commons Attribution-ShareAlike license http://creativecommons.org/licenses/by-sa/4.0/") & " "
             exewo &= "-usageterms=" & gf("This work is licensed to the public under the Creative Commons Attribution-ShareAlike license http://creativecommons.org/licenses/by-sa/4.0/") & " "
         End If
-        exewo &= foppp   'Quelle
+        exewo &= gf(foppp)   'Quelle
         foto = fona & "_ppp.jpg"
-        exewo &= " -o " & foto   'Ziel
+        exewo &= " -o " & gf(foto)   'Ziel
 
         FileOpen(1, exifbat, OpenMode.Output)
         Print(1, exewo)
         FileClose(1)
-        ' Shell with Wait False returns at once. The one-second pause is the only delay before the
-        ' work files may be deleted.
-        Shell(gf(exifbat), AppWinStyle.Hide, False)
+        ' Shell waits until the batch file has run, so the work files are no longer needed below.
+        Shell(gf(exifbat), AppWinStyle.Hide, True)
         Application.DoEvents()
         Thread.Sleep(1000)
         Application.DoEvents()
@@ -394,10 +395,11 @@ Partial Public Class MiriDex
         j = wmapz - 1
         For i = 0 To 799
             k = "R"
-            ' The first pixel with blue above 20 starts a 6-pixel brightness window below it.
+            ' The first pixel with blue above 20 starts a 6-pixel brightness window below it; in the
+            ' bottom six rows there is no room for one.
             For y = 5 To 399              'Rote Boje suchen
                 col = WorkMap(j).GetPixel(i, y)
-                If col.B > 20 And k = "R" Then
+                If col.B > 20 And k = "R" And y < 394 Then
                     For x = 1 To 6
                         pixel(x) = CInt(brightness(WorkMap(j).GetPixel(i, y + x))) 'Brightness ergibt die Helligkeit eines Farbwerts
                     Next

@@ -33,6 +33,12 @@ Public Class ExifTests
                             {Main.TextBox1.Text, Main.TextBox2.Text, Main.TextBox6.Text, Main.TextBox7.Text, Main.TextBox8.Text, Main.TextBox9.Text, Main.TextBox11.Text, Main.TextBox12.Text, Main.TextBox13.Text, Main.TextBox14.Text, Main.TextBox15b.Text})
                Assert.Equal({"ü", "ï"}, {Main.Todo1.Text, Main.Todo2.Text})
            End Sub)
+        ' A second picture without GPS, date and description shows none of the first one's.
+        Dim plain = Picture("plain.jpg", 64, 48, Sub(g) g.Clear(Color.Gray))
+        ExifTool("-q", "-overwrite_original", "-Make=Nikon", "-Model=D750", plain)
+        Answer(Sub() Main.Button1.PerformClick(), plain)
+        Ui(Sub() Assert.Equal({"Nikon", "D750", "", "", "", "", "", "", "", "", ""},
+                              {Main.TextBox1.Text, Main.TextBox2.Text, Main.TextBox6.Text, Main.TextBox7.Text, Main.TextBox8.Text, Main.TextBox9.Text, Main.TextBox11.Text, Main.TextBox12.Text, Main.TextBox13.Text, Main.TextBox14.Text, Main.TextBox15b.Text}))
     End Sub
 
     <Fact>
@@ -72,11 +78,11 @@ Public Class ExifTests
     End Sub
 
     ''' <summary>Loads the panorama, fills the EXIF fields and the Settings tab, and presses save Panorama.</summary>
-    Private Shared Sub Save(ByVal pano As String, ByVal rights As Boolean, ByVal delete As Boolean)
+    Private Shared Sub Save(ByVal pano As String, ByVal rights As Boolean, ByVal delete As Boolean, Optional ByVal tool As String = "/usr/bin/exiftool")
         Start()
         Load(pano)
         Ui(Sub()
-               Main.Label31.Text = "/usr/bin/exiftool"
+               Main.Label31.Text = tool
                Main.TextBoxBreite.Text = "1200"
                Main.CheckRight.Checked = rights
                Main.CheckDelWork.Checked = delete
@@ -98,7 +104,7 @@ Public Class ExifTests
 
     <Fact>
     Public Sub SavePanoramaWritesTheExifIntoThePppFile()
-        Dim pano = Panorama("pano.jpg")
+        Dim pano = Panorama("my pano.jpg")
         Save(pano, True, False)
         Dim ppp = pano.Replace(".jpg", "_ppp.jpg")
         Assert.True(Made(ppp))
@@ -116,7 +122,11 @@ Public Class ExifTests
         Dim pano = Panorama("pano.jpg")
         Dim other = IO.Path.Combine(IO.Path.GetDirectoryName(pano), "other.jpg")
         IO.File.Copy(pano, other)
-        Save(pano, False, True)
+        ' An ExifTool that takes two seconds still finds its work files.
+        Dim slow = IO.Path.Combine(IO.Path.GetDirectoryName(pano), "slowtool")
+        IO.File.WriteAllText(slow, "#!/bin/sh" & vbLf & "sleep 2" & vbLf & "exec exiftool ""$@""" & vbLf)
+        Process.Start("chmod", "+x " & slow).WaitForExit()
+        Save(pano, False, True, slow)
         Dim ppp = pano.Replace(".jpg", "_ppp.jpg")
         Assert.True(Made(ppp))
         Assert.DoesNotContain("Rights", ExifTool("-s2", "-Rights", ppp))
