@@ -171,6 +171,7 @@ Partial Public Class MiriDex
 
             g.Flush(CType(-1, FlushIntention))
         End Using
+        fnt.Dispose()
         Foto1.Image = WorkMap(9)
         aktstatus()
         LabelS2.Text = shift.xt
@@ -310,15 +311,15 @@ Partial Public Class MiriDex
                     blau = 255
                 Case 120 To 179
                     blau = 255
-                    rot = 255 * (tt - 120) / 120
+                    rot = 255 * (tt - 120) / 60
                 Case 180 To 239
-                    blau = 255 - 255 * (tt - 180) / 180
+                    blau = 255 - 255 * (tt - 180) / 60
                     rot = 255
                 Case 240 To 299
                     rot = 255
-                    gruen = 255 * (tt - 240) / 240
+                    gruen = 255 * (tt - 240) / 60
                 Case 300 To 359
-                    rot = 255 - 255 * (tt - 300) / 300
+                    rot = 255 - 255 * (tt - 300) / 60
                     gruen = 255
                 Case Else
                     ' tt outside 0 to 359 stops in the debugger.
@@ -494,7 +495,8 @@ Partial Public Class MiriDex
         MixBlau = hls2rgb("H", TrackBlauTon.Value, TrackBlauHell.Value, TrackBlauSatt.Value)
     End Function
     Public Sub ShowBlau()
-        ' A new bitmap is made on every call and filled with the mixed colour.
+        ' A new bitmap is made on every call and filled with the mixed colour; the one it replaces
+        ' is released.
         Dim fname As New Bitmap(PictureBlau.Width, PictureBlau.Height)
         Dim blau As Color
 
@@ -503,6 +505,7 @@ Partial Public Class MiriDex
             g.Clear(blau)
             g.Flush()
         End Using
+        If PictureBlau.Image IsNot Nothing Then PictureBlau.Image.Dispose()
         PictureBlau.Image = fname
     End Sub
 
@@ -577,7 +580,9 @@ Partial Public Class MiriDex
         If ey > 0 Then                                               'eckstange
             Using g As Graphics = Graphics.FromImage(Ziel)
                 For x = 0 To xbreit - 1
-                    g.DrawLine(New Pen(Ziel.GetPixel(x, ey)), x, 0, x, ey)
+                    Using p1 As New Pen(Ziel.GetPixel(x, ey))
+                        g.DrawLine(p1, x, 0, x, ey)
+                    End Using
                 Next
                 g.Flush(CType(-1, FlushIntention))
             End Using
@@ -592,14 +597,17 @@ Partial Public Class MiriDex
                     irot = xr + (urot - xr) * p
                     igruen = xg + (ugruen - xg) * p
                     iblau = xb + (ublau - xb) * p
-                    g.DrawLine(New Pen(Color.FromArgb(255, irot, igruen, iblau)), 0, j, xbreit, j)
+                    Using p2 As New Pen(Color.FromArgb(255, irot, igruen, iblau))
+                        g.DrawLine(p2, 0, j, xbreit, j)
+                    End Using
                 Next
                 g.Flush(CType(-1, FlushIntention))
             End Using
 
-            ' Rows oy to uy fade from fu into the original pixels: zz 0 is pure fu, and zz = sp
-            ' leaves the pixel unchanged. GetPixel and SetPixel per pixel make this the slow part.
-            For zz = 0 To sp
+            ' Rows oy to uy - 1 fade from fu into the original pixels: zz 0 is pure fu, and row uy
+            ' (zz = sp) would stay unchanged, so with uy = oy no row is blended. GetPixel and
+            ' SetPixel per pixel make this the slow part.
+            For zz = 0 To sp - 1
                 y = oy + zz
                 For x = 0 To xbreit - 1
                     out = Ziel.GetPixel(x, y)
@@ -613,6 +621,7 @@ Partial Public Class MiriDex
                 Next
             Next
         End If
+        gesamt.Dispose()
     End Sub
 
     Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click

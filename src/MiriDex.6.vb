@@ -110,6 +110,7 @@ Partial Public Class MiriDex
         Using g As Graphics = Graphics.FromImage(bild)
             g.Clear(farbe) : g.Flush()
         End Using
+        If PictureBraun.Image IsNot Nothing Then PictureBraun.Image.Dispose()
         PictureBraun.Image = bild
     End Sub
     Private Sub Efaerben()
@@ -164,8 +165,9 @@ Partial Public Class MiriDex
         If eh > 0 Then
             Using m As Graphics = Graphics.FromImage(Ziel)
                 For z = 0 To breit - 1
-                    Dim p1 As New Pen(Ziel.GetPixel(z, eh))
-                    m.DrawLine(p1, z, eh, z, hoch - 1)
+                    Using p1 As New Pen(Ziel.GetPixel(z, eh))
+                        m.DrawLine(p1, z, eh, z, hoch - 1)
+                    End Using
                 Next z
                 m.Flush(CType(-1, FlushIntention))
             End Using
@@ -173,23 +175,24 @@ Partial Public Class MiriDex
         End If
         If ho > 0 Then
             Using id As Graphics = Graphics.FromImage(Ziel)
-                ' Gradient from fo at row hu to fu at the bottom row. bgu, r and i carry red,
-                ' green and blue here.
+                ' Gradient from fo at row hu to fu at the bottom row; where hu is the bottom row it
+                ' is fo. bgu, r and i carry red, green and blue here.
                 s = hoch - 1 - hu
                 For z = 0 To s
-                    fraction = z / s
+                    If s > 0 Then fraction = z / s
                     bgu = CInt(br + (ru - br) * fraction)
                     r = CInt(CInt(bg + (gu - bg) * fraction))
                     i = CInt(CInt(bl + (bu - bl) * fraction))
-                    Dim p2 As New Pen(Drawing.Color.FromArgb(255, bgu, r, i))
-                    id.DrawLine(p2, 0, z + hu, breit, z + hu)
+                    Using p2 As New Pen(Drawing.Color.FromArgb(255, bgu, r, i))
+                        id.DrawLine(p2, 0, z + hu, breit, z + hu)
+                    End Using
                 Next z
                 id.Flush(CType(-1, FlushIntention))
             End Using
-            ' Blends rows ho to hu from the unchanged picture to fo, so the gradient starts at hu
-            ' without a seam. If hu is above ho, s is negative and no row is blended.
+            ' Blends rows ho to hu - 1 from the unchanged picture to fo, so the gradient starts at
+            ' hu, which already holds fo, without a seam. If hu is not below ho, no row is blended.
             s = hu - ho
-            For z = 0 To s
+            For z = 0 To s - 1
                 b = ho + z
                 For x As Integer = 0 To breit - 1
                     farbe = Ziel.GetPixel(x, b)
@@ -203,6 +206,7 @@ Partial Public Class MiriDex
                 Next x
             Next z
         End If
+        erdpinsel.Dispose()
     End Sub
     Private Sub Button59_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button59.Click
         ' Records the ground-fill settings under type "G" in entry wmapz, and stores wmapz in

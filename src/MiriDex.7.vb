@@ -6,13 +6,13 @@ Partial Public Class MiriDex
         ' The factors must be copied into history before they are reset below, or the step would
         ' record the neutral values. They are stored as whole numbers in thousandths.
         history(wmapz).td = "F"
-        history(wmapz).ro = CInt(0.5 + vaeri.ro * 1000)
-        history(wmapz).gr = CInt(0.5 + vaeri.gr * 1000)
-        history(wmapz).bl = CInt(0.5 + vaeri.bl * 1000)
-        history(wmapz).he = CInt(0.5 + vaeri.he * 1000)
-        history(wmapz).ko = CInt(0.5 + vaeri.ko * 1000)
-        history(wmapz).sa = CInt(0.5 + vaeri.sa * 1000)
-        history(wmapz).ga = CInt(0.5 + vaeri.ga * 1000)
+        history(wmapz).ro = CInt(vaeri.ro * 1000)
+        history(wmapz).gr = CInt(vaeri.gr * 1000)
+        history(wmapz).bl = CInt(vaeri.bl * 1000)
+        history(wmapz).he = CInt(vaeri.he * 1000)
+        history(wmapz).ko = CInt(vaeri.ko * 1000)
+        history(wmapz).sa = CInt(vaeri.sa * 1000)
+        history(wmapz).ga = CInt(vaeri.ga * 1000)
 
         wmapz = wmapz + 1
         Call faerbe(WorkMap(wmapz - 1), WorkMap(wmapz))
@@ -134,6 +134,7 @@ Partial Public Class MiriDex
             Next i
             canvas5.Flush(True)
         End Using
+        Blur_pen.Dispose()
         Foto5.Image = WorkMap(9)
         aktstatus()
         Call ERcounter()
@@ -640,11 +641,11 @@ Partial Public Class MiriDex
                     If xºx < PW And yΔ < höhe Then gy = randbreit * te / PW
                     If xºx > PW + 2 * breite And yΔ < höhe Then gy = randbreit * te / PW
                     If xΔ < breite And yºy < PW Then gy = randbreit * ty / PW
-                    If xΔ < breite And yºy > PW + 2 * breite Then gy = randbreit * ty / PW
+                    If xΔ < breite And yºy > PW + 2 * höhe Then gy = randbreit * ty / PW
                     If xºx < PW And yºy < PW Then gy = randbreit * ty * te / PW ^ 2
                     If xºx > PW + 2 * breite And yºy < PW Then gy = randbreit * ty * te / PW ^ 2
-                    If xºx < PW And yºy > PW + 2 * breite Then gy = randbreit * ty * te / PW ^ 2
-                    If xºx > PW + 2 * breite And yºy > PW + 2 * breite Then gy = randbreit * ty * te / PW ^ 2
+                    If xºx < PW And yºy > PW + 2 * höhe Then gy = randbreit * ty * te / PW ^ 2
+                    If xºx > PW + 2 * breite And yºy > PW + 2 * höhe Then gy = randbreit * ty * te / PW ^ 2
                 Else
 
                     'höhe laenge die die Ellipse hat
@@ -710,8 +711,8 @@ Partial Public Class MiriDex
                 End If
 
             Next xºx
-            PanelBlur.Width = 0
         Next yºy
+        PanelBlur.Width = 0
         'Zeichen Farbe on Bild ueber blur setzen
         Using canvas As Graphics = Graphics.FromImage(Ziel)
 
@@ -724,5 +725,6 @@ Partial Public Class MiriDex
             canvas.Flush(True)
 
         End Using
+        im_clone.Dispose()
     End Sub
 End Class

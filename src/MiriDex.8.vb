@@ -184,6 +184,8 @@ Partial Public Class MiriDex
             bm.Dispose()
             density = density * 2
         Loop While density <= Skala
+        map.Dispose()
+        attributes.Dispose()
     End Sub
     Sub nextbitmap()
         If fo = "" Then Exit Sub
@@ -271,11 +273,10 @@ Partial Public Class MiriDex
     Public Function CheckSettings() As Integer
 
         Dim fail As Integer = 0
-        ' Returns 1 if any field is out of range, else 0. Here TextBox86 and TextBox87 must lie
-        ' within 5 to 199, while their LostFocus handlers keep 4 and 200.
-        If Val(TextBox86.Text) < 5 Or Val(TextBox86.Text) > 199 Then fail = 1
-        If Val(TextBox87.Text) < 5 Or Val(TextBox87.Text) > 199 Then fail = 1
-        If Val(TextBox88.Text) < 1 Or Val(TextBox88.Text) > 199 Then fail = 1
+        ' Returns 1 if any field is out of range, else 0: the ranges the LostFocus handlers keep.
+        If Val(TextBox86.Text) < 4 Or Val(TextBox86.Text) > 200 Then fail = 1
+        If Val(TextBox87.Text) < 4 Or Val(TextBox87.Text) > 200 Then fail = 1
+        If Val(TextBox88.Text) < 1 Or Val(TextBox88.Text) > 200 Then fail = 1
         If Val(TextBox89.Text) < 1 Or Val(TextBox89.Text) > 9 Then fail = 1
         Return fail
     End Function

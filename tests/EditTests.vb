@@ -36,6 +36,14 @@ Public Class EditTests
         Assert.True(Math.Abs(0 + want.R - got.R) <= tolerance And Math.Abs(0 + want.G - got.G) <= tolerance And Math.Abs(0 + want.B - got.B) <= tolerance, want.ToString() & " <> " & got.ToString())
     End Sub
 
+    ''' <summary>Saves the panorama 60 px wide (30 rows) from the EXIF tab.</summary>
+    Private Shared Sub SaveNarrow()
+        Main.Label31.Text = "/usr/bin/exiftool"
+        Main.TextBoxBreite.Text = "60"
+        Choose(0)
+        Main.Button4.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub MoveDragShowsDegreesBackResetsAndOkRecordsTheMove()
         Start()
@@ -97,8 +105,9 @@ Public Class EditTests
 
     <Fact>
     Public Sub SkyEnhanceColorizeBordersColoursAndOk()
+        Dim scenePath = Scene()
         Start()
-        Load(Scene())
+        Load(scenePath)
         Ui(Sub()
                Choose(2)
                Main.Button25.PerformClick()
@@ -130,13 +139,20 @@ Public Class EditTests
                Near(picked, Init.WorkMap(9).GetPixel(100, 1))
                Main.Button29.PerformClick()
                Assert.Equal({"H", "125", "375"}, {Init.history(1).td, CStr(Init.history(1).co), CStr(Init.history(1).cu)})
+               ' Both sliders at their lowest on a 60 px wide panorama: the blend has no row there.
+               Scroll(Main.TrackBar1, 15)
+               Scroll(Main.TrackBar2, 5)
+               Main.Button29.PerformClick()
+               SaveNarrow()
            End Sub)
+        Assert.True(Made(scenePath.Replace(".png", "_ppp.jpg")))
     End Sub
 
     <Fact>
     Public Sub GroundEnhanceColorizeBordersColoursAndOk()
+        Dim scenePath = Scene()
         Start()
-        Load(Scene())
+        Load(scenePath)
         Ui(Sub()
                Choose(3)
                Main.Button55.PerformClick()
@@ -160,12 +176,23 @@ Public Class EditTests
                Mouse(Main.Foto3, "Down", 100, 200)
                Assert.Equal(picked, Main.Button53.BackColor)
                Main.Button54.PerformClick()
+               ' Tone 150 (slider 209) lies halfway through its 60-wide segment, so its ramped channel is 128.
+               Scroll(Main.TrackBraunTon, 209)
+               Scroll(Main.TrackBraunHell, 0)
+               Scroll(Main.TrackBraunSatt, 0)
                Mouse(Main.PictureBraun, "Down", 5, 5)
                Assert.Equal(Main.MixBraun(), Main.Button54.BackColor)
+               Assert.Equal(Color.FromArgb(0, 255, 128), Main.Button54.BackColor)
                Near(Main.MixBraun(), Init.WorkMap(9).GetPixel(100, 399))
                Main.Button59.PerformClick()
                Assert.Equal({"G", "625", "875"}, {Init.history(1).td, CStr(Init.history(1).co), CStr(Init.history(1).cu)})
+               ' Both sliders at their lowest on a 60 px wide panorama: the gradient is one row there and the blend none.
+               Scroll(Main.TrackBar8, 15)
+               Scroll(Main.TrackBar9, 5)
+               Main.Button59.PerformClick()
+               SaveNarrow()
            End Sub)
+        Assert.True(Made(scenePath.Replace(".png", "_ppp.jpg")))
     End Sub
 
     <Fact>
