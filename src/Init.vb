@@ -113,10 +113,10 @@ Module Init
     Public wmapz As Integer = 0
     Public WorkMap(9) As Bitmap
     Public blure(9, 5) As Integer
-    Public vaeri As COLCANGE
+    Public vaeri As COLCHANGE
     Public korrform(4) As Integer
 
-    Public Structure COLCANGE
+    Public Structure COLCHANGE
         Dim ro As Single
         Dim gr As Single
         Dim bl As Single

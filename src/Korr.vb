@@ -637,9 +637,9 @@ Public Class Korr
         Dim y As Integer
         Dim r As Single
         Dim w As Single
-        Dim punktmaus0, punktmaus1, schleift30, schleift31 As PointF
-        w = 99999 ' entfärnung zu linker z lesten linie (es gibt eine rechte und eine linke linie)
-        r = 99999 '               ''          zu oberer z unterer linie (es gibt ein obere una eine untere)
+        Dim punktmaus0, punktmaus1, lotpunkt, fernpunkt As PointF
+        w = 99999 ' Entfernung zur linken oder rechten Linie
+        r = 99999 ' Entfernung zur oberen oder unteren Linie
         punktmaus0.X = ms.cx
         punktmaus0.Y = ms.cy
         punktmaus1.X = e.X
@@ -650,24 +650,24 @@ Public Class Korr
         ' against a point 1000 px away, so the sign holds for moves shorter than about 1000 px.
         Select Case act
             Case 1, 4, 5, 6, 7, 9
-                schleift31 = polar(punktmaus0, koz.wi, 1000, "R")
-                schleift30 = Lot(punktmaus0, schleift31, punktmaus1)
-                If Not Pexists(punktmaus0, schleift31, punktmaus1) Then
-                    schleift31 = polar(punktmaus0, koz.wi, 1000, "L")
-                    schleift30 = Lot(punktmaus0, schleift31, punktmaus1)
-                    r = Math.Sqrt((schleift30.X - punktmaus0.X) ^ 2 + (schleift30.Y - punktmaus0.Y) ^ 2)
+                fernpunkt = polar(punktmaus0, koz.wi, 1000, "R")
+                lotpunkt = Lot(punktmaus0, fernpunkt, punktmaus1)
+                If Not Pexists(punktmaus0, fernpunkt, punktmaus1) Then
+                    fernpunkt = polar(punktmaus0, koz.wi, 1000, "L")
+                    lotpunkt = Lot(punktmaus0, fernpunkt, punktmaus1)
+                    r = Math.Sqrt((lotpunkt.X - punktmaus0.X) ^ 2 + (lotpunkt.Y - punktmaus0.Y) ^ 2)
                 Else
-                    r = -Math.Sqrt((schleift30.X - punktmaus0.X) ^ 2 + (schleift30.Y - punktmaus0.Y) ^ 2)
+                    r = -Math.Sqrt((lotpunkt.X - punktmaus0.X) ^ 2 + (lotpunkt.Y - punktmaus0.Y) ^ 2)
                 End If
             Case 3, 8
-                schleift31 = polar(punktmaus0, koz.wi, 1000, "BR")
-                schleift30 = Lot(punktmaus0, schleift31, punktmaus1)
-                If Not Pexists(punktmaus0, schleift31, punktmaus1) Then
-                    schleift31 = polar(punktmaus0, koz.wi, 1000, "BL")
-                    schleift30 = Lot(punktmaus0, schleift31, punktmaus1)
-                    w = -Math.Sqrt((schleift30.X - punktmaus0.X) ^ 2 + (schleift30.Y - punktmaus0.Y) ^ 2)
+                fernpunkt = polar(punktmaus0, koz.wi, 1000, "BR")
+                lotpunkt = Lot(punktmaus0, fernpunkt, punktmaus1)
+                If Not Pexists(punktmaus0, fernpunkt, punktmaus1) Then
+                    fernpunkt = polar(punktmaus0, koz.wi, 1000, "BL")
+                    lotpunkt = Lot(punktmaus0, fernpunkt, punktmaus1)
+                    w = -Math.Sqrt((lotpunkt.X - punktmaus0.X) ^ 2 + (lotpunkt.Y - punktmaus0.Y) ^ 2)
                 Else
-                    w = Math.Sqrt((schleift30.X - punktmaus0.X) ^ 2 + (schleift30.Y - punktmaus0.Y) ^ 2)
+                    w = Math.Sqrt((lotpunkt.X - punktmaus0.X) ^ 2 + (lotpunkt.Y - punktmaus0.Y) ^ 2)
                 End If
         End Select
         Select Case act

@@ -85,10 +85,10 @@ Partial Public Class MiriDex
     End Sub
     Sub Display5()
 
-        Dim orgx, orgy As Integer
+        Dim rx, ry As Integer
         Dim i As Integer
         Dim Blur_pen As Pen
-        Dim wide, height As Integer
+        Dim x0, y0 As Integer
 
         Blur_pen = New Pen(Brushes.LightGreen, 2)
         If fo = "" Then Exit Sub
@@ -114,21 +114,20 @@ Partial Public Class MiriDex
                     Case Else
                         Blur_pen.Color = Color.Blue
                 End Select
-                orgx = blure(i, 3)
-                orgy = blure(i, 4)
-                ' Despite their names, wide and height hold the left and top edges and orgx, orgy
-                ' the half sizes. A centre x of 200 with half width 50 draws from 150 with width
-                ' 100.
-                wide = blure(i, 1) - orgx
-                height = blure(i, 2) - orgy
+                rx = blure(i, 3)
+                ry = blure(i, 4)
+                ' x0, y0 are the left and top edges and rx, ry the half sizes. A centre x of 200
+                ' with half width 50 draws from 150 with width 100.
+                x0 = blure(i, 1) - rx
+                y0 = blure(i, 2) - ry
 
                 Select Case blure(i, 5)
                     Case 0       '  Ellipse
 
-                        canvas5.DrawEllipse(Blur_pen, wide, height, 2 * orgx, 2 * orgy)
+                        canvas5.DrawEllipse(Blur_pen, x0, y0, 2 * rx, 2 * ry)
                     Case 1       ' Rechteck
 
-                        canvas5.DrawRectangle(Blur_pen, wide, height, 2 * orgx, 2 * orgy)
+                        canvas5.DrawRectangle(Blur_pen, x0, y0, 2 * rx, 2 * ry)
                 End Select
 
             Next i
@@ -295,8 +294,8 @@ Partial Public Class MiriDex
         Dim xp, yp, xd, yd As Single
         Dim a, b As Single
         Dim c As Single
-        Dim rechts As Boolean
-        rechts = False
+        Dim treffer As Boolean
+        treffer = False
         ' blur sets Flag.busy while it pumps events with DoEvents. Mouse events arriving then must
         ' leave blure alone.
         If Flag.busy Then Exit Sub
@@ -374,7 +373,7 @@ Partial Public Class MiriDex
 
                                 If Flag.delete = True Then Foto5.Cursor = Cursors.PanSouth
 
-                                rechts = True
+                                treffer = True
                                 Flag.movehv = "AKT"
                                 blure(0, 1) = i
                                 blure(0, 2) = CInt(1 * onBlur)
@@ -422,7 +421,7 @@ Partial Public Class MiriDex
 
                                 If Flag.delete = True Then Foto5.Cursor = Cursors.PanSouth
 
-                                rechts = True
+                                treffer = True
                                 Flag.movehv = "AKT"
                                 blure(0, 1) = i
                                 blure(0, 2) = CInt(1 * onBlur)
@@ -446,7 +445,7 @@ Partial Public Class MiriDex
         End If
 
         If Flag.movehv = "RSZ" Then
-            rechts = True
+            treffer = True
             i = blure(0, 1)
 
             ' The drag is halved because the centre and the half size both move by it, which keeps
@@ -494,7 +493,7 @@ Partial Public Class MiriDex
         End If
 
         ' With no outline under the cursor the active index is cleared, so a click does nothing.
-        If rechts = False Then
+        If treffer = False Then
             Foto5.Cursor = Cursors.Default
             blure(0, 1) = 0
         End If
@@ -580,12 +579,12 @@ Partial Public Class MiriDex
     Sub blur1(ByVal Orig As Bitmap, ByVal Ziel As Bitmap, ByVal enr As Integer)
 
         Dim im_clone As Bitmap
-        Dim xºx, yºy As Integer
-        Dim onBlur As System.Drawing.Color
+        Dim xx, yy As Integer
+        Dim farbe As System.Drawing.Color
         Dim gewicht As Single
         Dim zx, zy As Integer
-        Dim bxºc As Single
-        Dim v As Integer
+        Dim wsum As Single
+        Dim sr As Integer
 
         Dim ty, te As Integer
         Dim dx As Single
@@ -599,7 +598,7 @@ Partial Public Class MiriDex
         Dim breite, höhe As Integer
         Dim mx, my As Integer
         Dim bumu, l As Single
-        Dim x1, y1 As Integer
+        Dim sg, sb As Integer
 
         ' Region values are scaled by picture height / 400. A picture 1200 high gives 3, so a
         ' centre x of 100 becomes 300.
@@ -624,12 +623,12 @@ Partial Public Class MiriDex
             canvas3.Flush(True)
 
         End Using
-        For yºy = 0 To im_clone.Height - 1
-            PanelBlur.Width = CInt(PanelTodo.Width * yºy / im_clone.Height)
+        For yy = 0 To im_clone.Height - 1
+            PanelBlur.Width = CInt(PanelTodo.Width * yy / im_clone.Height)
 
-            For xºx = 0 To im_clone.Width - 1
-                xΔ = Math.Abs(PW + breite - xºx)
-                yΔ = Math.Abs(PW + höhe - yºy)
+            For xx = 0 To im_clone.Width - 1
+                xΔ = Math.Abs(PW + breite - xx)
+                yΔ = Math.Abs(PW + höhe - yy)
 
                 If blure(enr, 5) = 1 Then
                     te = PW - (xΔ - breite)
@@ -638,14 +637,14 @@ Partial Public Class MiriDex
                     ' Within the margin the radius fades linearly with te / PW, and at the corners
                     ' with the product of both fades. With PW 10, a pixel 5 pixels outside the
                     ' side gets half of randbreit.
-                    If xºx < PW And yΔ < höhe Then gy = randbreit * te / PW
-                    If xºx > PW + 2 * breite And yΔ < höhe Then gy = randbreit * te / PW
-                    If xΔ < breite And yºy < PW Then gy = randbreit * ty / PW
-                    If xΔ < breite And yºy > PW + 2 * höhe Then gy = randbreit * ty / PW
-                    If xºx < PW And yºy < PW Then gy = randbreit * ty * te / PW ^ 2
-                    If xºx > PW + 2 * breite And yºy < PW Then gy = randbreit * ty * te / PW ^ 2
-                    If xºx < PW And yºy > PW + 2 * höhe Then gy = randbreit * ty * te / PW ^ 2
-                    If xºx > PW + 2 * breite And yºy > PW + 2 * höhe Then gy = randbreit * ty * te / PW ^ 2
+                    If xx < PW And yΔ < höhe Then gy = randbreit * te / PW
+                    If xx > PW + 2 * breite And yΔ < höhe Then gy = randbreit * te / PW
+                    If xΔ < breite And yy < PW Then gy = randbreit * ty / PW
+                    If xΔ < breite And yy > PW + 2 * höhe Then gy = randbreit * ty / PW
+                    If xx < PW And yy < PW Then gy = randbreit * ty * te / PW ^ 2
+                    If xx > PW + 2 * breite And yy < PW Then gy = randbreit * ty * te / PW ^ 2
+                    If xx < PW And yy > PW + 2 * höhe Then gy = randbreit * ty * te / PW ^ 2
+                    If xx > PW + 2 * breite And yy > PW + 2 * höhe Then gy = randbreit * ty * te / PW ^ 2
                 Else
 
                     'höhe laenge die die Ellipse hat
@@ -665,7 +664,7 @@ Partial Public Class MiriDex
                         dx = Math.Abs(dist - dx)
 
                         ' -77 makes the kernel loops below run from 77 down to -77 with step 1, so
-                        ' they do no iterations; bxºc stays 0 and the pixel keeps the copied
+                        ' they do no iterations; wsum stays 0 and the pixel keeps the copied
                         ' original, meaning nothing beyond the fade margin is blurred.
                         gy = -77
                         If dx < PW Then
@@ -676,19 +675,19 @@ Partial Public Class MiriDex
                 End If
 
 
-                v = 0
-                x1 = 0
-                y1 = 0
-                bxºc = 0
+                sr = 0
+                sg = 0
+                sb = 0
+                wsum = 0
                 For zx = -gy To gy
                     For zy = -gy To gy
 
-                        xΔ = mx - breite - PW + xºx + zx
-                        yΔ = my - höhe - PW + yºy + zy
+                        xΔ = mx - breite - PW + xx + zx
+                        yΔ = my - höhe - PW + yy + zy
 
                         If (xΔ >= 0 And yΔ >= 0 And xΔ < Orig.Width And yΔ < Orig.Height) Then
 
-                            onBlur = Orig.GetPixel(xΔ, yΔ)
+                            farbe = Orig.GetPixel(xΔ, yΔ)
 
                             ' The weight falls off with distance from the kernel centre but stays
                             ' positive, since the corner lies only about 1.41 gy away. With gy 10,
@@ -696,22 +695,22 @@ Partial Public Class MiriDex
                             gewicht = Math.Abs(gy * 2.1) - (Math.Sqrt(zy ^ 2 + zx ^ 2))
                             ' With a zero radius the single pixel keeps its own colour.
                             If gy = 0 Then gewicht = 1
-                            v = v + (onBlur.R * gewicht)
-                            x1 = x1 + (onBlur.G * gewicht)
-                            y1 = y1 + (onBlur.B * gewicht)
-                            bxºc = bxºc + gewicht
+                            sr = sr + (farbe.R * gewicht)
+                            sg = sg + (farbe.G * gewicht)
+                            sb = sb + (farbe.B * gewicht)
+                            wsum = wsum + gewicht
                         End If
                     Next
                 Next
 
                 ' Only kernel pixels that lie inside Orig are counted. If none do, the pixel keeps
                 ' the copied original.
-                If bxºc > 0 Then ' Sicherheitscheck
-                    im_clone.SetPixel(xºx, yºy, Color.FromArgb(255, CInt(v / bxºc), CInt(x1 / bxºc), CInt(y1 / bxºc)))
+                If wsum > 0 Then ' Sicherheitscheck
+                    im_clone.SetPixel(xx, yy, Color.FromArgb(255, CInt(sr / wsum), CInt(sg / wsum), CInt(sb / wsum)))
                 End If
 
-            Next xºx
-        Next yºy
+            Next xx
+        Next yy
         PanelBlur.Width = 0
         'Zeichen Farbe on Bild ueber blur setzen
         Using canvas As Graphics = Graphics.FromImage(Ziel)

@@ -156,12 +156,11 @@ Partial Public Class MiriDex
                     New Single() {0, 0, 0, 0, 1.0F}})
             ' ColorMatrix für zerhackstückeln einstellen
             attributes.SetColorMatrix(rn)
-            ' rcsrc is the destination on Ziel and rcdest the shrunken area in bm. Drawing bm back
-            ' at full size blurs by the shrink factor.
-            Dim rcsrc As New Rectangle(px, py, dx, dy)
+            ' Drawing bm back at full size blurs by the shrink factor.
+            Dim rcziel As New Rectangle(px, py, dx, dy)
             ' dx/density is rounded to Integer, and bm is sized by the same rounding of map.Width,
-            ' so rcdest stays inside bm.
-            Dim rcdest As New Rectangle(0, 0, dx / density, dy / density)
+            ' so rcbm stays inside bm.
+            Dim rcbm As New Rectangle(0, 0, dx / density, dy / density)
             Dim bm As New Bitmap(map.Width / density, map.Height / density, Imaging.PixelFormat.Format32bppArgb)
             Using gfx As Graphics = Graphics.FromImage(CType(bm, System.Drawing.Image))
                 gfx.CompositingQuality = CompositingQuality.HighQuality
@@ -169,7 +168,7 @@ Partial Public Class MiriDex
                 gfx.SmoothingMode = SmoothingMode.HighQuality
                 gfx.Clear(Color.Transparent)
                 ' zerhacken.....
-                gfx.DrawImage(CType(map, System.Drawing.Image), rcdest, 0, 0, dx, dy, GraphicsUnit.Pixel, attributes)
+                gfx.DrawImage(CType(map, System.Drawing.Image), rcbm, 0, 0, dx, dy, GraphicsUnit.Pixel, attributes)
                 gfx.Flush()
             End Using
             ' ....und wieder zusammensetzen, Zieltransparenz ist noch max
@@ -177,7 +176,7 @@ Partial Public Class MiriDex
                 g.CompositingQuality = CompositingQuality.HighQuality
                 g.InterpolationMode = InterpolationMode.HighQualityBicubic
                 g.SmoothingMode = SmoothingMode.HighQuality
-                g.DrawImage(CType(bm, System.Drawing.Image), rcsrc, rcdest, GraphicsUnit.Pixel)
+                g.DrawImage(CType(bm, System.Drawing.Image), rcziel, rcbm, GraphicsUnit.Pixel)
                 g.Flush(CType(-1, System.Drawing.Drawing2D.FlushIntention))
             End Using
             ' Zwischenbild bm freigeben
@@ -352,7 +351,7 @@ Partial Public Class MiriDex
         TextBox89.Text = "3"
     End Sub
 
-    Private Sub Button5_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Korr.Show()
     End Sub
 

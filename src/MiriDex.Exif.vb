@@ -92,7 +92,7 @@ Partial Public Class MiriDex
         End If
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim namout = exiflog & ".tmp"
         ToolTip8.SetToolTip(LabelQN, "")
         ' A path shorter than 4 characters counts as unset, so tab 7 is shown instead of running.
@@ -268,7 +268,7 @@ pr:
         lInstr = qp
     End Function
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         fo = ""
         Dim ff As Single = 0.0
 

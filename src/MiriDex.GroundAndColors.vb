@@ -143,7 +143,7 @@ Partial Public Class MiriDex
     ''' Ziel is rebuilt from Orig on every call, so repeated fills do not build on each other.
     ''' </summary>
     Private Sub erdfarb(ByVal Orig As Bitmap, ByVal Ziel As Bitmap)
-        Dim b, r, i, br, bl, bg, bgu, ru, gu, bu As Integer, fraction As Single
+        Dim b, ir, ig, ib, br, bl, bg, ru, gu, bu As Integer, fraction As Single
         Dim farbe As Color
         Dim z, s, ho, hu, eh, breit, hoch As Integer
         Dim erdpinsel As New SolidBrush(himmel.fo)
@@ -176,14 +176,14 @@ Partial Public Class MiriDex
         If ho > 0 Then
             Using id As Graphics = Graphics.FromImage(Ziel)
                 ' Gradient from fo at row hu to fu at the bottom row; where hu is the bottom row it
-                ' is fo. bgu, r and i carry red, green and blue here.
+                ' is fo.
                 s = hoch - 1 - hu
                 For z = 0 To s
                     If s > 0 Then fraction = z / s
-                    bgu = CInt(br + (ru - br) * fraction)
-                    r = CInt(CInt(bg + (gu - bg) * fraction))
-                    i = CInt(CInt(bl + (bu - bl) * fraction))
-                    Using p2 As New Pen(Drawing.Color.FromArgb(255, bgu, r, i))
+                    ir = CInt(br + (ru - br) * fraction)
+                    ig = CInt(CInt(bg + (gu - bg) * fraction))
+                    ib = CInt(CInt(bl + (bu - bl) * fraction))
+                    Using p2 As New Pen(Drawing.Color.FromArgb(255, ir, ig, ib))
                         id.DrawLine(p2, 0, z + hu, breit, z + hu)
                     End Using
                 Next z
@@ -196,13 +196,13 @@ Partial Public Class MiriDex
                 b = ho + z
                 For x As Integer = 0 To breit - 1
                     farbe = Ziel.GetPixel(x, b)
-                    bgu = farbe.R : r = farbe.G : i = farbe.B
+                    ir = farbe.R : ig = farbe.G : ib = farbe.B
                     ' Weight of fo grows from 0 at row ho to 1 at row hu. For example, with s = 10
                     ' and z = 5, the result is half fo and half picture.
-                    bgu = CInt(br * z / s + (bgu * (s - z) / s))
-                    r = CInt(bg * z / s + (r * (s - z) / s))
-                    i = CInt(bl * z / s + (i * (s - z) / s))
-                    Ziel.SetPixel(x, b, Color.FromArgb(255, bgu, r, i))
+                    ir = CInt(br * z / s + (ir * (s - z) / s))
+                    ig = CInt(bg * z / s + (ig * (s - z) / s))
+                    ib = CInt(bl * z / s + (ib * (s - z) / s))
+                    Ziel.SetPixel(x, b, Color.FromArgb(255, ir, ig, ib))
                 Next x
             Next z
         End If
@@ -255,14 +255,14 @@ Partial Public Class MiriDex
     Private Sub faerbe(ByVal Orig As Bitmap, ByVal Ziel As Bitmap)
         Dim breit, hoch As Integer
         breit = Ziel.Width : hoch = Ziel.Height
-        Dim bild1 As New ImageAttributes, maske As ColorMatrix
-        Dim rotscal, grunscal, blauscal, farbdreh, farbkont, farbsatt, farbgam As Single
+        Dim attribute As New ImageAttributes, maske As ColorMatrix
+        Dim rotscal, grunscal, blauscal, farbhell, farbkont, farbsatt, farbgam As Single
         Dim tmpc1, tmpc2, tmpc3 As Single, tmplum As Single
         Dim maxbild1, maxmaske As ColorMatrix
         Dim rexcl As New Rectangle(0, 0, breit, hoch)
         If fo = "" Then Exit Sub
         rotscal = vaeri.ro : grunscal = vaeri.gr : blauscal = vaeri.bl
-        farbdreh = vaeri.he : farbkont = vaeri.ko : farbsatt = vaeri.sa
+        farbhell = vaeri.he : farbkont = vaeri.ko : farbsatt = vaeri.sa
         farbgam = vaeri.ga
         ' Contrast scales each channel around 0.5. For example, ko = 2 gives 2x - 0.5, so 0.5
         ' stays 0.5.
@@ -275,14 +275,14 @@ Partial Public Class MiriDex
         maxbild1 = New ColorMatrix(New Single()() {New Single() {rotscal, 0, 0, 0, 0}, New Single() {0, grunscal, 0, 0, 0}, New Single() {0, 0, blauscal, 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {0, 0, 0, 0, 1}}) 'Farbanpassung
         ' Row 4 is the translation row. It adds the contrast offset plus the brightness value he
         ' to red, green and blue.
-        maxmaske = New ColorMatrix(New Single()() {New Single() {farbkont * (tmpc1 + farbsatt), farbkont * tmpc1, farbkont * tmpc1, 0, 0}, New Single() {farbkont * tmpc2, farbkont * (tmpc2 + farbsatt), farbkont * tmpc2, 0, 0}, New Single() {farbkont * tmpc3, farbkont * tmpc3, farbkont * (tmpc3 + farbsatt), 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {tmplum + farbdreh, tmplum + farbdreh, tmplum + farbdreh, 0, 1}})
+        maxmaske = New ColorMatrix(New Single()() {New Single() {farbkont * (tmpc1 + farbsatt), farbkont * tmpc1, farbkont * tmpc1, 0, 0}, New Single() {farbkont * tmpc2, farbkont * (tmpc2 + farbsatt), farbkont * tmpc2, 0, 0}, New Single() {farbkont * tmpc3, farbkont * tmpc3, farbkont * (tmpc3 + farbsatt), 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {tmplum + farbhell, tmplum + farbhell, tmplum + farbhell, 0, 1}})
         ' GDI+ applies a ColorMatrix to a row vector, so this product applies the channel scaling
         ' first, then saturation, contrast and brightness.
         maxbild1 = MatrixMultiply(maxbild1, maxmaske)
-        bild1.SetColorMatrix(maxbild1) : bild1.SetGamma(farbgam)
+        attribute.SetColorMatrix(maxbild1) : attribute.SetGamma(farbgam)
         Dim zg0 As Graphics = Graphics.FromImage(Ziel)
-        zg0.DrawImage(Orig, rexcl, 0, 0, breit, hoch, GraphicsUnit.Pixel, bild1)
-        zg0.Flush() : zg0.Dispose() : bild1.Dispose()
+        zg0.DrawImage(Orig, rexcl, 0, 0, breit, hoch, GraphicsUnit.Pixel, attribute)
+        zg0.Flush() : zg0.Dispose() : attribute.Dispose()
     End Sub
     ''' <summary>
     ''' Plain 5x5 product m1 times m2. Applying the result equals applying m1, then m2.

@@ -284,86 +284,84 @@ Partial Public Class MiriDex
         Dim rot, gruen, blau As Integer
         Dim lum As Single
         Dim out As Color
-        Dim rotmin, gruenmin, blaumin As Integer
+        Dim cmax, cmin As Integer
 
         If eh = "H" Then
-            ' In "H" mode red is fixed at 255; tt above 0 raises gruen (tt 25 gives 96), tt 0 or
-            ' below raises blau (tt -50 gives about 128).
+            ' In "H" mode blue is fixed at 255; tt above 0 raises red (tt 25 gives 96), tt 0 or
+            ' below raises green (tt -50 gives about 128).
             If tt > 0 Then
-                gruen = 192 * tt / 50                          ' >0
-                blau = 0
-                rot = 255
-            Else
-                blau = 255 * tt / -100
+                rot = 192 * tt / 50                          ' >0
                 gruen = 0
-                rot = 255
+                blau = 255
+            Else
+                gruen = 255 * tt / -100
+                rot = 0
+                blau = 255
             End If
         Else
+            rot = 0
             gruen = 0
             blau = 0
-            rot = 0
             Select Case tt
                 Case 0 To 59
-                    gruen = 255
-                    blau = 255 * tt / 60
+                    rot = 255
+                    gruen = 255 * tt / 60
                 Case 60 To 119
-                    gruen = 255 - 255 * (tt - 60) / 60
-                    blau = 255
-                Case 120 To 179
-                    blau = 255
-                    rot = 255 * (tt - 120) / 60
-                Case 180 To 239
-                    blau = 255 - 255 * (tt - 180) / 60
-                    rot = 255
-                Case 240 To 299
-                    rot = 255
-                    gruen = 255 * (tt - 240) / 60
-                Case 300 To 359
-                    rot = 255 - 255 * (tt - 300) / 60
+                    rot = 255 - 255 * (tt - 60) / 60
                     gruen = 255
+                Case 120 To 179
+                    gruen = 255
+                    blau = 255 * (tt - 120) / 60
+                Case 180 To 239
+                    gruen = 255 - 255 * (tt - 180) / 60
+                    blau = 255
+                Case 240 To 299
+                    blau = 255
+                    rot = 255 * (tt - 240) / 60
+                Case 300 To 359
+                    blau = 255 - 255 * (tt - 300) / 60
+                    rot = 255
                 Case Else
                     ' tt outside 0 to 359 stops in the debugger.
                     Debugger.Break()
             End Select
         End If
 
-        ' Positive th blends toward white, negative toward black; e.g. gruen 96 with th 50 becomes
+        ' Positive th blends toward white, negative toward black; e.g. rot 96 with th 50 becomes
         ' about 176, with th -50 it becomes 48.
         If th > 0 Then
+            rot = rot + (255 - rot) * th / 100
             gruen = gruen + (255 - gruen) * th / 100
             blau = blau + (255 - blau) * th / 100
-            rot = rot + (255 - rot) * th / 100
         Else
+            rot = rot * (100 + th) / 100
             gruen = gruen * (100 + th) / 100
             blau = blau * (100 + th) / 100
-            rot = rot * (100 + th) / 100
         End If
 
-        ' After these comparisons rotmin holds the largest and gruenmin the smallest of the three
+        ' After these comparisons cmax holds the largest and cmin the smallest of the three
         ' channels.
-        rotmin = gruen
-        gruenmin = gruen
-        If blau > rotmin Then rotmin = blau
-        If rot > rotmin Then rotmin = rot
-        If blau < gruenmin Then gruenmin = blau
-        If rot < gruenmin Then gruenmin = rot
+        cmax = rot
+        cmin = rot
+        If gruen > cmax Then cmax = gruen
+        If blau > cmax Then cmax = blau
+        If gruen < cmin Then cmin = gruen
+        If blau < cmin Then cmin = blau
 
         ' Rounded midpoint of largest and smallest; e.g. 255 and 0 give Int(65280 / 510) = 128.
-        lum = Int(((rotmin + gruenmin) * 255 + 255) / 510)
+        lum = Int(((cmax + cmin) * 255 + 255) / 510)
         ' ts moves each channel toward lum by -ts percent: -100 gives plain grey, positive values
         ' push channels away from lum.
+        rot = rot + (lum - rot) * ts / -100
         gruen = gruen + (lum - gruen) * ts / -100
         blau = blau + (lum - blau) * ts / -100
-        rot = rot + (lum - rot) * ts / -100
 
         ' Only the upper bound is clamped here.
+        If rot > 255 Then rot = 255
         If gruen > 255 Then gruen = 255
         If blau > 255 Then blau = 255
-        If rot > 255 Then rot = 255
 
-        ' The arguments fill R, G and B in the order gruen, blau, rot, so rot ends up in the blue
-        ' channel and gruen in the red one.
-        out = Color.FromArgb(255, gruen, blau, rot)
+        out = Color.FromArgb(255, rot, gruen, blau)
         hls2rgb = out
     End Function
 
@@ -374,13 +372,13 @@ Partial Public Class MiriDex
         Hsetvalues()
     End Sub
 
-    Private Sub HTrackBar1_Scroll_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
+    Private Sub HTrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         ' Keeps TrackBar2 at least 10 below TrackBar1, so the blend band in himmelfarb (uy - oy)
         ' stays positive.
         If TrackBar2.Value > TrackBar1.Value - 10 Then TrackBar2.Value = TrackBar1.Value - 10
         Hsetvalues()
     End Sub
-    Private Sub HTrackBar2_Scroll_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar2.Scroll
+    Private Sub HTrackBar2_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar2.Scroll
         If TrackBar1.Value < TrackBar2.Value + 10 Then TrackBar1.Value = TrackBar2.Value + 10
         Hsetvalues()
     End Sub
@@ -497,16 +495,16 @@ Partial Public Class MiriDex
     Public Sub ShowBlau()
         ' A new bitmap is made on every call and filled with the mixed colour; the one it replaces
         ' is released.
-        Dim fname As New Bitmap(PictureBlau.Width, PictureBlau.Height)
+        Dim bild As New Bitmap(PictureBlau.Width, PictureBlau.Height)
         Dim blau As Color
 
         blau = MixBlau()
-        Using g As Graphics = Graphics.FromImage(fname)
+        Using g As Graphics = Graphics.FromImage(bild)
             g.Clear(blau)
             g.Flush()
         End Using
         If PictureBlau.Image IsNot Nothing Then PictureBlau.Image.Dispose()
-        PictureBlau.Image = fname
+        PictureBlau.Image = bild
     End Sub
 
     Private Sub Hfaerben()
@@ -711,7 +709,7 @@ Partial Public Class MiriDex
         aktstatus()
     End Sub
     Private Sub Button55_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button55.Click
-        Dim ykoor As Integer
+        Dim summe As Integer
         Dim out As Color
         Dim xd, yd, x As Integer
         erdfarb(WorkMap(wmapz), WorkMap(9))
@@ -723,8 +721,8 @@ Partial Public Class MiriDex
                 ' Same scan as Button25 but from the bottom row upward; the row found sets
                 ' TrackBar7, and the other two sit 2 and 52 above it.
                 out = WorkMap(9).GetPixel(x, yd)
-                ykoor = 0 + out.R + out.G + out.B
-                If ykoor < 200 Then                                   ' schwarz
+                summe = 0 + out.R + out.G + out.B
+                If summe < 200 Then                                   ' schwarz
                     xd = 1
                     x = 800
                 End If

@@ -447,7 +447,7 @@ Partial Public Class MiriDex
 
     'Karte öffnen auf dem derzeitigen Ort
     '------------------------------------
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button17.Click
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         Dim uri As String, search As String
         ' Button17 is enabled only when both coordinate fields are filled in.
         Dim lat As String = degs(TextBox7.Text)
@@ -518,15 +518,15 @@ Partial Public Class MiriDex
     '--------------------------
     Sub calcmove(ByVal sk As Integer)
         'Parameter sk= Skalierung
-        Dim pi As Single, ps As String = ""
-        pi = 0.4722
+        Dim ylimit As Single, ps As String = ""
+        ylimit = 0.4722
         ' Keeps the horizontal offset within half a turn. With sk 800, an offset of 500 becomes
         ' -300, that is -135°.
         If shift.xp + shift.xv > sk / 2 Then shift.xv -= sk
         If shift.xp + shift.xv < -sk / 2 Then shift.xv += sk
         ' Limits vertical movement to ±0.4722·sk, which is ±170 in the degree value below.
-        If shift.yp + shift.yv > pi * sk Then shift.yv = pi * sk - shift.yp ' maximal sk /2
-        If shift.yp + shift.yv < -pi * sk Then shift.yv = -pi * sk - shift.yp
+        If shift.yp + shift.yv > ylimit * sk Then shift.yv = ylimit * sk - shift.yp ' maximal sk /2
+        If shift.yp + shift.yv < -ylimit * sk Then shift.yv = -ylimit * sk - shift.yp
         shift.xg = Int(0.5 + CInt((shift.xp + shift.xv) * 360) / sk)
         shift.yg = Int(0.5 + CInt((shift.yp + shift.yv) * 360) / sk)
         shift.xt = LTrim(Str(shift.xg)) & "°"
