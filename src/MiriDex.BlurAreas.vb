@@ -376,7 +376,7 @@ Partial Public Class MiriDex
                                 treffer = True
                                 Flag.movehv = "AKT"
                                 blure(0, 1) = i
-                                blure(0, 2) = CInt(1 * onBlur)
+                                blure(0, 2) = CInt(onBlur)
                                 blure(i, 0) = 3
                             Else
                                 If blure(i, 0) = 3 Then
@@ -424,7 +424,7 @@ Partial Public Class MiriDex
                                 treffer = True
                                 Flag.movehv = "AKT"
                                 blure(0, 1) = i
-                                blure(0, 2) = CInt(1 * onBlur)
+                                blure(0, 2) = CInt(onBlur)
                                 blure(i, 0) = 3
                             Else
                                 If blure(i, 0) = 3 Then

@@ -51,9 +51,9 @@ Partial Public Class MiriDex
         map = New Bitmap(2 * (m1 + x1), 2 * (m2 + x1), Imaging.PixelFormat.Format32bppArgb)
         ' Zwischenbild für Zurechtrücken im Rand-Bereich
         ' Bild einkopieren
-        Using g As Graphics = Graphics.FromImage(CType(map, System.Drawing.Image))
+        Using g As Graphics = Graphics.FromImage(map)
             ' Shifts Orig so the point (dx, dy) lands at the map centre (m1 + x1, m2 + x1).
-            g.DrawImage(CType(Orig, System.Drawing.Image), (m1 + x1) - dx, (m2 + x1) - dy)
+            g.DrawImage(Orig, (m1 + x1) - dx, (m2 + x1) - dy)
             ' gebügeltes Original immer in der Mitte; Rand erfahrungsgemäß ausreichend
             g.Flush(CType(-1, System.Drawing.Drawing2D.FlushIntention))
         End Using
@@ -162,21 +162,21 @@ Partial Public Class MiriDex
             ' so rcbm stays inside bm.
             Dim rcbm As New Rectangle(0, 0, dx / density, dy / density)
             Dim bm As New Bitmap(map.Width / density, map.Height / density, Imaging.PixelFormat.Format32bppArgb)
-            Using gfx As Graphics = Graphics.FromImage(CType(bm, System.Drawing.Image))
+            Using gfx As Graphics = Graphics.FromImage(bm)
                 gfx.CompositingQuality = CompositingQuality.HighQuality
                 gfx.InterpolationMode = InterpolationMode.HighQualityBicubic
                 gfx.SmoothingMode = SmoothingMode.HighQuality
                 gfx.Clear(Color.Transparent)
                 ' zerhacken.....
-                gfx.DrawImage(CType(map, System.Drawing.Image), rcbm, 0, 0, dx, dy, GraphicsUnit.Pixel, attributes)
+                gfx.DrawImage(map, rcbm, 0, 0, dx, dy, GraphicsUnit.Pixel, attributes)
                 gfx.Flush()
             End Using
             ' ....und wieder zusammensetzen, Zieltransparenz ist noch max
-            Using g As Graphics = Graphics.FromImage(CType(Ziel, System.Drawing.Image))
+            Using g As Graphics = Graphics.FromImage(Ziel)
                 g.CompositingQuality = CompositingQuality.HighQuality
                 g.InterpolationMode = InterpolationMode.HighQualityBicubic
                 g.SmoothingMode = SmoothingMode.HighQuality
-                g.DrawImage(CType(bm, System.Drawing.Image), rcziel, rcbm, GraphicsUnit.Pixel)
+                g.DrawImage(bm, rcziel, rcbm, GraphicsUnit.Pixel)
                 g.Flush(CType(-1, System.Drawing.Drawing2D.FlushIntention))
             End Using
             ' Zwischenbild bm freigeben
@@ -191,9 +191,9 @@ Partial Public Class MiriDex
         wmapz += 1
         ' WorkMap(wmapz) must already hold a bitmap after the increment. The previous bitmap is
         ' drawn into it stretched to 800 x 400.
-        Using g As Graphics = Graphics.FromImage(CType(WorkMap(wmapz), System.Drawing.Image))
+        Using g As Graphics = Graphics.FromImage(WorkMap(wmapz))
             ' denn Bitmap neu aufbauen
-            g.DrawImage(CType(WorkMap(wmapz - 1), System.Drawing.Image), 0, 0, 800, 400)
+            g.DrawImage(WorkMap(wmapz - 1), 0, 0, 800, 400)
         End Using
         ' The new bitmap starts as a copy, so the change mark is cleared before the status is
         ' refreshed.

@@ -50,7 +50,7 @@ Partial Public Class MiriDex
         Flag.conv = -1
         Flag.delete = False
         ' Setting the text fires TextChanged, which recomputes maxh and the label.
-        TextBoxBreite.Text = LTrim(Str(CInt(maxw)))
+        TextBoxBreite.Text = LTrim(Str(maxw))
         Button39.Enabled = False
         todoset(1)
         Flag.currtab = 0
@@ -121,7 +121,6 @@ Partial Public Class MiriDex
         Dim jl = 0
         Flag.conv = -1
         Button4.Enabled = False
-        fi = OpenFileDialog1.FileName
         LabelQN.Text = fina(fi, 0)
 
         ' Delete the old log first, or the wait loop below would end at once and read the previous
@@ -137,12 +136,12 @@ Partial Public Class MiriDex
         ' Each percent sign is doubled because cmd expands % in batch files. Quotes from gf keep
         ' paths with spaces together. Output goes to a .tmp file first; only the rename on the
         ' next line creates exiflog.
-        Print(1, CStr(gf(exiftool.Replace("%", "%%")) & " " & gf(fi.Replace("%", "%%")) & " > " & gf((tempdir & "\" & namout).Replace("%", "%%")) & Chr(10) & Chr(13)))
+        Print(1, gf(exiftool.Replace("%", "%%")) & " " & gf(fi.Replace("%", "%%")) & " > " & gf((tempdir & "\" & namout).Replace("%", "%%")) & Chr(10) & Chr(13))
         ' The rename makes exiflog appear only after the tool has finished writing, which is what
         ' the wait loop below checks for. It runs in tempdir, the current directory set at load.
-        Print(1, CStr("ren " & gf(namout) & " " & gf(exiflog) & Chr(10) & Chr(13)))
+        Print(1, "ren " & gf(namout) & " " & gf(exiflog) & Chr(10) & Chr(13))
         FileClose(1)
-        Dim cm = Shell(gf(exifbat), AppWinStyle.Hide)
+        Shell(gf(exifbat), AppWinStyle.Hide)
         ' Polls once a second, pumping messages, until the renamed log exists.
         Do
             System.Windows.Forms.Application.DoEvents()
@@ -206,8 +205,7 @@ pr:
     ''' line.
     ''' </summary>
     Function gf(ByVal tt As String) As String
-        Dim sa = """" & tt & """"
-        gf = sa
+        Return """" & tt & """"
     End Function
 
 
@@ -270,7 +268,6 @@ pr:
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         fo = ""
-        Dim ff As Single = 0.0
 
         Flag.conv = 0
         ToolTip9.SetToolTip(LabelZN, "")
@@ -318,7 +315,7 @@ pr:
             g.InterpolationMode = Drawing2D.InterpolationMode.Bicubic
             g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             g.Clear(Color.Black)
-            g.DrawImage(LoadImage, 0, 1 * ff, CInt(800), j1)
+            g.DrawImage(LoadImage, 0, ff, CInt(800), j1)
         End Using
 
         On Error GoTo 0

@@ -146,7 +146,6 @@ Partial Public Class MiriDex
         Dim b, ir, ig, ib, br, bl, bg, ru, gu, bu As Integer, fraction As Single
         Dim farbe As Color
         Dim z, s, ho, hu, eh, breit, hoch As Integer
-        Dim erdpinsel As New SolidBrush(himmel.fo)
         breit = Ziel.Width : hoch = Ziel.Height
         ' Converts per-mille to pixel rows. For example, ho = 750 on a 600-row image gives row
         ' 450.
@@ -181,8 +180,8 @@ Partial Public Class MiriDex
                 For z = 0 To s
                     If s > 0 Then fraction = z / s
                     ir = CInt(br + (ru - br) * fraction)
-                    ig = CInt(CInt(bg + (gu - bg) * fraction))
-                    ib = CInt(CInt(bl + (bu - bl) * fraction))
+                    ig = CInt(bg + (gu - bg) * fraction)
+                    ib = CInt(bl + (bu - bl) * fraction)
                     Using p2 As New Pen(Drawing.Color.FromArgb(255, ir, ig, ib))
                         id.DrawLine(p2, 0, z + hu, breit, z + hu)
                     End Using
@@ -206,7 +205,6 @@ Partial Public Class MiriDex
                 Next x
             Next z
         End If
-        erdpinsel.Dispose()
     End Sub
     Private Sub Button59_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button59.Click
         ' Records the ground-fill settings under type "G" in entry wmapz, and stores wmapz in
@@ -255,7 +253,7 @@ Partial Public Class MiriDex
     Private Sub faerbe(ByVal Orig As Bitmap, ByVal Ziel As Bitmap)
         Dim breit, hoch As Integer
         breit = Ziel.Width : hoch = Ziel.Height
-        Dim attribute As New ImageAttributes, maske As ColorMatrix
+        Dim attribute As New ImageAttributes
         Dim rotscal, grunscal, blauscal, farbhell, farbkont, farbsatt, farbgam As Single
         Dim tmpc1, tmpc2, tmpc3 As Single, tmplum As Single
         Dim maxbild1, maxmaske As ColorMatrix

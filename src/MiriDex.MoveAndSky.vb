@@ -84,7 +84,6 @@ Partial Public Class MiriDex
     End Sub
 
     Public Sub Display1()
-        Dim offset As Integer = 0
         Dim b, w As Integer
         Dim x, y As Integer
         Dim sunx As Single
@@ -283,7 +282,6 @@ Partial Public Class MiriDex
     Public Function hls2rgb(ByVal eh As String, ByVal tt As Integer, ByVal th As Integer, ByVal ts As Integer) As Color    'eh  "H" oder "E"
         Dim rot, gruen, blau As Integer
         Dim lum As Single
-        Dim out As Color
         Dim cmax, cmin As Integer
 
         If eh = "H" Then
@@ -361,8 +359,7 @@ Partial Public Class MiriDex
         If gruen > 255 Then gruen = 255
         If blau > 255 Then blau = 255
 
-        out = Color.FromArgb(255, rot, gruen, blau)
-        hls2rgb = out
+        Return Color.FromArgb(255, rot, gruen, blau)
     End Function
 
     Private Sub HCheckSkyOben_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckSkyOben.CheckedChanged
@@ -496,11 +493,9 @@ Partial Public Class MiriDex
         ' A new bitmap is made on every call and filled with the mixed colour; the one it replaces
         ' is released.
         Dim bild As New Bitmap(PictureBlau.Width, PictureBlau.Height)
-        Dim blau As Color
 
-        blau = MixBlau()
         Using g As Graphics = Graphics.FromImage(bild)
-            g.Clear(blau)
+            g.Clear(MixBlau())
             g.Flush()
         End Using
         If PictureBlau.Image IsNot Nothing Then PictureBlau.Image.Dispose()
@@ -546,7 +541,6 @@ Partial Public Class MiriDex
         Dim uy As Integer                   ' Ypos Unterer Himmel
         Dim ey As Integer                   ' Ypos EckStange
         Dim zz, sp, x, y, j As Integer
-        Dim gesamt As New SolidBrush(himmel.fo)
 
         xbreit = Ziel.Width
         ygrad = Ziel.Height
@@ -619,7 +613,6 @@ Partial Public Class MiriDex
                 Next
             Next
         End If
-        gesamt.Dispose()
     End Sub
 
     Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click

@@ -28,7 +28,6 @@ Partial Public Class MiriDex
 
         Dim foppp As String
         foppp = tempdir & "ppptemp.jpg"
-        If FileIO.FileSystem.FileExists(foto) Then Kill(foto)
         Dim ArrImgEnc As ImageCodecInfo()
         ArrImgEnc = ImageCodecInfo.GetImageEncoders
         Dim EncPar As New EncoderParameters(1)
@@ -41,7 +40,6 @@ Partial Public Class MiriDex
         PanelSuccess.Visible = True
         PanelBlur.Width = 0
         PanelSuccess.Width = 1
-        PanelBlur.Width = 0
         ErrorPanel.Visible = True
         TabControl.Visible = False
         StatusStatus.Text = msg(37, lang)
@@ -184,7 +182,6 @@ Partial Public Class MiriDex
             exewo &= "-usageterms=" & gf("This work is licensed to the public under the Creative Commons Attribution-ShareAlike license http://creativecommons.org/licenses/by-sa/4.0/") & " "
         End If
         exewo &= gf(foppp)   'Quelle
-        foto = fona & "_ppp.jpg"
         exewo &= " -o " & gf(foto)   'Ziel
 
         FileOpen(1, exifbat, OpenMode.Output)
