@@ -12,9 +12,6 @@ Module Init
     ''' </summary>
     Public Const pw = 800
     Public Const ph = 400
-    ''' <summary>
-    ''' WorkMap and the first dimension of blure both have upper bound 9, the same as maxmaps.
-    ''' </summary>
     Public Const maxmaps = 9
 
     Public exiftool As String
@@ -111,8 +108,8 @@ Module Init
     ''' </summary>
     Public history(99) As HIST
     Public wmapz As Integer = 0
-    Public WorkMap(9) As Bitmap
-    Public blure(9, 5) As Integer
+    Public WorkMap(maxmaps) As Bitmap
+    Public blure(maxmaps, 5) As Integer
     Public vaeri As COLCHANGE
     Public korrform(4) As Integer
 
@@ -492,10 +489,7 @@ Module Init
 
         'Read the registry
         RegCreate(regsoft, regprog)
-        ' This path must stay equal to "Software\" & regsoft & "\" & regprog, the key RegCreate
-        ' has just ensured. If the constants change and this string does not, OpenSubKey returns
-        ' Nothing and the next line throws.
-        subKey = "Software\SymeRio\PanoramaProgram"
+        subKey = "Software\" & regsoft & "\" & regprog
         regnameGF = Microsoft.Win32.Registry.CurrentUser
         regnameUF = regnameGF.OpenSubKey(subKey)
         ' Values written by RegistrySave are restored here. The defaults apply only when a value
@@ -556,9 +550,7 @@ Module Init
 
         'Write to registry
         RegCreate(regsoft, regprog)
-        ' Same hard-coded path as in RegistryLoad. It must match regsoft and regprog, or
-        ' OpenSubKey returns Nothing and the first SetValue throws.
-        subKey = "Software\SymeRio\PanoramaProgram"
+        subKey = "Software\" & regsoft & "\" & regprog
         regnameGF = Microsoft.Win32.Registry.CurrentUser
         ' The True argument opens the key for writing. A key opened read-only makes SetValue throw
         ' UnauthorizedAccessException.

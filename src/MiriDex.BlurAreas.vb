@@ -53,7 +53,7 @@ Partial Public Class MiriDex
     Sub Reset5()
         Dim i, j As Integer
 
-        For i = 0 To 9
+        For i = 0 To maxmaps
             For j = 0 To 4
                 blure(i, j) = 0
             Next
@@ -147,7 +147,7 @@ Partial Public Class MiriDex
 
         ' Rows 1 to 9 hold the regions, so the count stays at 9 or less. Row 0 holds the count,
         ' the active index and the handle code.
-        If blure(0, 0) > 8 Then Exit Sub
+        If blure(0, 0) >= maxmaps Then Exit Sub
 
         Flag.movehv = "NEU"
         i = blure(0, 0) + 1
@@ -170,7 +170,7 @@ Partial Public Class MiriDex
     Private Sub Button43_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button43.Click
         Dim i As Integer
 
-        If blure(0, 0) > 8 Then Exit Sub
+        If blure(0, 0) >= maxmaps Then Exit Sub
 
         Flag.movehv = "NEU"
         i = blure(0, 0) + 1
@@ -200,10 +200,10 @@ Partial Public Class MiriDex
             Button40.Enabled = True
             Button49.Enabled = True
             ' The add buttons come back only while fewer than 9 regions exist.
-            If blure(0, 0) < 9 Then
+            If blure(0, 0) < maxmaps Then
                 Button42.Enabled = True
             End If
-            If blure(0, 0) < 9 Then
+            If blure(0, 0) < maxmaps Then
                 Button43.Enabled = True
             End If
             Button47.Enabled = True
@@ -532,7 +532,7 @@ Partial Public Class MiriDex
 
         Call blur(WorkMap(wmapz - 1), WorkMap(wmapz))
         Call nextbitmap()
-        For i = 0 To 9
+        For i = 0 To maxmaps
             For j = 0 To 4
                 blure(i, j) = 0
             Next
@@ -602,7 +602,7 @@ Partial Public Class MiriDex
 
         ' Region values are scaled by picture height / 400. A picture 1200 high gives 3, so a
         ' centre x of 100 becomes 300.
-        verh = Orig.Height / 400
+        verh = Orig.Height / ph
         wertmul = 1
 
         randbreit = CInt(Val(TextBox89.Text) * verh / 2)

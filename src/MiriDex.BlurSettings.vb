@@ -29,7 +29,7 @@ Partial Public Class MiriDex
 
         ' Settings are given for a 400-pixel-high image and scaled to Orig's height. The Integer
         ' assignments below round the scaled values.
-        scale = Orig.Height / 400
+        scale = Orig.Height / ph
 
         ' Skalierung zur Bildgröße  
         h = 1
@@ -193,7 +193,7 @@ Partial Public Class MiriDex
         ' drawn into it stretched to 800 x 400.
         Using g As Graphics = Graphics.FromImage(WorkMap(wmapz))
             ' denn Bitmap neu aufbauen
-            g.DrawImage(WorkMap(wmapz - 1), 0, 0, 800, 400)
+            g.DrawImage(WorkMap(wmapz - 1), 0, 0, pw, ph)
         End Using
         ' The new bitmap starts as a copy, so the change mark is cleared before the status is
         ' refreshed.

@@ -8,10 +8,10 @@ Partial Public Class MiriDex
 
         Dim i As Integer
 
-        For i = 0 To 9
+        For i = 0 To maxmaps
             ' These are 800x400 work bitmaps, matching the 2:1 panorama ratio. Index 0 holds the
             ' scaled preview, 1 a copy, and 9 the undo copy.
-            WorkMap(i) = New Bitmap(CInt(800), CInt(400), PixelFormat.Format24bppRgb)
+            WorkMap(i) = New Bitmap(pw, ph, PixelFormat.Format24bppRgb)
         Next
 
         'directory
@@ -20,7 +20,7 @@ Partial Public Class MiriDex
 
         ' Relative names such as exifbat and exiflog resolve in this folder after ChDir. ChDrive
         ' is needed because ChDir does not change the drive. Both are restored on close.
-        tempdir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & IO.Path.DirectorySeparatorChar & "MiriDex"
+        tempdir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData) & IO.Path.DirectorySeparatorChar & tempsubdir
         If Not Directory.Exists(tempdir) Then
             MkDir(tempdir)
         End If
@@ -28,12 +28,12 @@ Partial Public Class MiriDex
         ChDrive(tempdir.Substring(0, 1))
         ChDir(tempdir)
 
-        exifbat = "panotool.bat"
-        exiflog = "panotool.log"
+        exifbat = exbat
+        exiflog = exlog
 
         RegistryLoad()
 
-        Text = "Mibelio's Panorama Program v0.9.52"
+        Text = "Mibelio's Panorama Program v" & version
 
         shift.yt = ""
         shift.xt = ""
@@ -303,8 +303,8 @@ pr:
         TextBox3.Text = LTrim(Str(LoadImage.Width))
         ' j1 is the preview height at width 800, and ff is the top offset that places the image at
         ' the bottom. For 8000x3000, j1 = 300 and ff = 100. A 2:1 image gives ff = 0.
-        Dim j1 = CInt(LoadImage.Height * 800 / LoadImage.Width)
-        ff = 400 - j1
+        Dim j1 = CInt(LoadImage.Height * pw / LoadImage.Width)
+        ff = ph - j1
 
         ' If drawing fails, message 101 is shown and the rest is skipped.
         On Error GoTo gd
@@ -315,18 +315,18 @@ pr:
             g.InterpolationMode = Drawing2D.InterpolationMode.Bicubic
             g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
             g.Clear(Color.Black)
-            g.DrawImage(LoadImage, 0, ff, CInt(800), j1)
+            g.DrawImage(LoadImage, 0, ff, pw, j1)
         End Using
 
         On Error GoTo 0
 
         Using g As Graphics = Graphics.FromImage(WorkMap(1))
-            g.DrawImage(WorkMap(0), 0, 0, CInt(800), CInt(400))
+            g.DrawImage(WorkMap(0), 0, 0, pw, ph)
         End Using
 
         'undomap
         Using g As Graphics = Graphics.FromImage(WorkMap(9))
-            g.DrawImage(WorkMap(0), 0, 0, CInt(800), CInt(400))
+            g.DrawImage(WorkMap(0), 0, 0, pw, ph)
         End Using
 
         wmapz = 1

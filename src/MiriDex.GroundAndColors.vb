@@ -119,8 +119,8 @@ Partial Public Class MiriDex
         Enabled = False
         ' Turns a slider value into per-mille of the image height. For example, 100 gives (400 -
         ' 100) * 1000 / 400 = 750, and 400 gives 0, which switches the fill off in erdfarb.
-        himmel.ho = (400 - TrackBar8.Value) * 1000 / 400
-        himmel.hu = (400 - TrackBar9.Value) * 1000 / 400
+        himmel.ho = (ph - TrackBar8.Value) * 1000 / ph
+        himmel.hu = (ph - TrackBar9.Value) * 1000 / ph
         himmel.fo = erdo
         himmel.fu = erdu
         ' Guards against running erdfarb again while a pass is still busy. The cursor and Enabled

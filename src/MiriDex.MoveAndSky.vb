@@ -18,8 +18,8 @@ Partial Public Class MiriDex
         If Flag.movehv = "" Then Exit Sub
         If Flag.busy Then Exit Sub
         ' Only pointer positions strictly inside the 800 x 400 preview are taken.
-        If Flag.movehv = "H" And e.X > 0 And e.X < 800 Then shift.xp = e.X - shift.xm
-        If Flag.movehv = "V" And e.Y > 0 And e.Y < 400 Then shift.yp = e.Y - shift.ym
+        If Flag.movehv = "H" And e.X > 0 And e.X < pw Then shift.xp = e.X - shift.xm
+        If Flag.movehv = "V" And e.Y > 0 And e.Y < ph Then shift.yp = e.Y - shift.ym
         If Not Flag.busy Then Display1()
     End Sub
 
@@ -113,11 +113,11 @@ Partial Public Class MiriDex
             sunx = Val(sz.Substring(0, 2)) + Val(sz.Substring(3, 2)) / 60
             ' 00:00 lands at x 400, and 24 hours span the 800 px width; e.g. 18:00 gives 1000,
             ' which wraps to 200.
-            sunx = sunx * 800 / 24 + 400
-            If sunx > 800 Then sunx = sunx - 800
+            sunx = sunx * pw / 24 + 400
+            If sunx > pw Then sunx = sunx - pw
         End If
 
-        calcmove(800)
+        calcmove(pw)
         schieben(0, 9)                                  ' schieben
         x = shift.xg
 
@@ -127,26 +127,26 @@ Partial Public Class MiriDex
             g.SmoothingMode = SmoothingMode.HighQuality
 
             b = 200
-            g.DrawLine(Pens.Blue, 0, b, 800, b)
+            g.DrawLine(Pens.Blue, 0, b, pw, b)
 
             If sunx > -1 Then
                 b = sunx
                 g.FillEllipse(Brushes.Yellow, Int(b - 15), 1, 30, 30)             'sun
-                g.DrawLine(System.Drawing.Pens.Yellow, b, 20, b, 400)             'sun
+                g.DrawLine(System.Drawing.Pens.Yellow, b, 20, b, ph)             'sun
             End If
 
             ' The zero-degree line follows the shift with the same degree-to-pixel scale as
             ' schieben; negative positions wrap by one width.
-            b = 400 + Int(0.5 + shift.xg * 800 / 360)
-            If b < 0 Then b = b + 800
+            b = 400 + Int(0.5 + shift.xg * pw / 360)
+            If b < 0 Then b = b + pw
             ' Three adjacent 1 px lines make a 3 px wide marker.
             For w = -1 To +1
-                g.DrawLine(Pens.Green, b + w, 0, b + w, 400)                  ' 0 grad
+                g.DrawLine(Pens.Green, b + w, 0, b + w, ph)                  ' 0 grad
             Next
 
             For w = 1 To 3
-                b = w * 0.25 * 800
-                g.DrawLine(Pens.Red, b, 30, b, 400)
+                b = w * 0.25 * pw
+                g.DrawLine(Pens.Red, b, 30, b, ph)
             Next
 
             ' Each letter is one character of msg 69, centred on its red line at x 200, 400 or
@@ -163,7 +163,7 @@ Partial Public Class MiriDex
             sz = Mid(msg(69, lang), 2, 1)   ' westen
             ' West sits on the wrap seam, so it is drawn right-aligned at the right edge and again
             ' at the left edge.
-            b = 800 - g.MeasureString(sz, fnt).Width + 1                   ' width
+            b = pw - g.MeasureString(sz, fnt).Width + 1                   ' width
             g.DrawString(sz, fnt, Brushes.Red, b, 0)
             g.DrawString(sz, fnt, Brushes.Red, -1, 0)                   ' width
 
@@ -204,12 +204,12 @@ Partial Public Class MiriDex
         ' recoloured from the current slot into it before the guide lines are added.
         himmelfarb(WorkMap(wmapz), WorkMap(9))
         Using g As Graphics = Graphics.FromImage(WorkMap(9))
-            b = 400 - TrackBar1.Value
-            g.DrawLine(Pens.Magenta, 0, b, 800, b)
-            b = 400 - TrackBar2.Value
-            g.DrawLine(Pens.Magenta, 0, b, 800, b)
-            b = 400 - TrackBar3.Value
-            g.DrawLine(Pens.ForestGreen, 0, b, 800, b)
+            b = ph - TrackBar1.Value
+            g.DrawLine(Pens.Magenta, 0, b, pw, b)
+            b = ph - TrackBar2.Value
+            g.DrawLine(Pens.Magenta, 0, b, pw, b)
+            b = ph - TrackBar3.Value
+            g.DrawLine(Pens.ForestGreen, 0, b, pw, b)
             g.Flush(CType(-1, FlushIntention))
         End Using
         Foto2.Image = WorkMap(9)
@@ -234,21 +234,21 @@ Partial Public Class MiriDex
                 out = 0 + col.R + col.G + col.B
                 If out < 200 Then                                   ' schwarz
                     b = 1
-                    i = 800
+                    i = pw
                 End If
                 i = i + 1
-            Loop While i <= 799
+            Loop While i <= pw - 1
             If (j < 3) Or (j > 398) Then b = 1
             If b = 0 Then
                 ' E.g. first clear row 20 gives TrackBar3 379, TrackBar1 377 and TrackBar2 327;
                 ' the 50 gap stays above the 10-step minimum the scroll handlers keep.
-                TrackBar3.Value = 400 - (j + 1)
+                TrackBar3.Value = ph - (j + 1)
                 TrackBar1.Value = TrackBar3.Value - 2
                 TrackBar2.Value = TrackBar1.Value - 50
-                j = 400
+                j = ph
             End If
             j = j + 1
-        Loop While j <= 399
+        Loop While j <= ph - 1
         Display2()
     End Sub
     Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click                   ' reset himmmel
@@ -388,7 +388,7 @@ Partial Public Class MiriDex
             ' thousandths of the height from the top, so himmelfarb can apply them to a bitmap of
             ' any height. E.g. 350 gives 125, which is row 50 of a 400-row image. -1 means the
             ' step is off.
-            himmel.eh = (400 - TrackBar3.Value) * 1000 / 400
+            himmel.eh = (ph - TrackBar3.Value) * 1000 / ph
             Button20.Enabled = True
             Button29.Enabled = True
             Flag.change = "CHAN"
@@ -397,8 +397,8 @@ Partial Public Class MiriDex
         End If
 
         If CheckSkyFarb.Checked Then                                                            'farbverlauf
-            himmel.ho = (400 - TrackBar1.Value) * 1000 / 400
-            himmel.hu = (400 - TrackBar2.Value) * 1000 / 400
+            himmel.ho = (ph - TrackBar1.Value) * 1000 / ph
+            himmel.hu = (ph - TrackBar2.Value) * 1000 / ph
             himmel.fo = skyo
             himmel.fu = skyu
 
@@ -506,8 +506,8 @@ Partial Public Class MiriDex
         If fo = "" Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Me.Enabled = False
-        himmel.ho = (400 - TrackBar1.Value) * 1000 / 400
-        himmel.hu = (400 - TrackBar2.Value) * 1000 / 400
+        himmel.ho = (ph - TrackBar1.Value) * 1000 / ph
+        himmel.hu = (ph - TrackBar2.Value) * 1000 / ph
         himmel.fo = skyo
         himmel.fu = skyu
 
@@ -690,12 +690,12 @@ Partial Public Class MiriDex
         If fo = "" Then Exit Sub
         erdfarb(WorkMap(wmapz), WorkMap(9))
         Using g As Graphics = Graphics.FromImage(WorkMap(9))
-            b = 400 - TrackBar9.Value
-            g.DrawLine(Pens.Magenta, 0, b, 800, b)
-            b = 400 - TrackBar8.Value
-            g.DrawLine(Pens.Magenta, 0, b, 800, b)
-            b = 400 - TrackBar7.Value
-            g.DrawLine(Pens.ForestGreen, 0, b, 800, b)
+            b = ph - TrackBar9.Value
+            g.DrawLine(Pens.Magenta, 0, b, pw, b)
+            b = ph - TrackBar8.Value
+            g.DrawLine(Pens.Magenta, 0, b, pw, b)
+            b = ph - TrackBar7.Value
+            g.DrawLine(Pens.ForestGreen, 0, b, pw, b)
             g.Flush(CType(-1, FlushIntention))
         End Using
         Foto3.Image = WorkMap(9)
@@ -706,7 +706,7 @@ Partial Public Class MiriDex
         Dim out As Color
         Dim xd, yd, x As Integer
         erdfarb(WorkMap(wmapz), WorkMap(9))
-        yd = 399
+        yd = ph - 1
         Do
             xd = 0
             x = 0
@@ -717,13 +717,13 @@ Partial Public Class MiriDex
                 summe = 0 + out.R + out.G + out.B
                 If summe < 200 Then                                   ' schwarz
                     xd = 1
-                    x = 800
+                    x = pw
                 End If
                 x = x + 1
-            Loop While x <= 799
+            Loop While x <= pw - 1
             If (yd < 3) Or (yd > 398) Then xd = 1
             If xd = 0 Then
-                TrackBar7.Value = 400 - (yd + 1)
+                TrackBar7.Value = ph - (yd + 1)
                 TrackBar9.Value = TrackBar7.Value + 2
                 TrackBar8.Value = TrackBar9.Value + 50
                 yd = 0
@@ -756,7 +756,7 @@ Partial Public Class MiriDex
     End Sub
     Public Sub Esetvalues()
         If CheckEarthUnten.Checked Then
-            himmel.eh = (400 - TrackBar7.Value) * 1000 / 400
+            himmel.eh = (ph - TrackBar7.Value) * 1000 / ph
             Button50.Enabled = True
             Button59.Enabled = True
             Flag.change = "CHAN"
@@ -765,8 +765,8 @@ Partial Public Class MiriDex
         End If
 
         If CheckEarthFarb.Checked Then                                                            'farbverlauf
-            himmel.ho = (400 - TrackBar8.Value) * 1000 / 400
-            himmel.hu = (400 - TrackBar9.Value) * 1000 / 400
+            himmel.ho = (ph - TrackBar8.Value) * 1000 / ph
+            himmel.hu = (ph - TrackBar9.Value) * 1000 / ph
             himmel.fo = erdo
             himmel.fu = erdu
 

@@ -178,8 +178,8 @@ Partial Public Class MiriDex
         exewo &= "-imagedescription=" & gf(TextBox15b.Text) & " "
         exewo &= "-software=" & gf("Mibelio's Panorama Program") & " "
         If CheckRight.Checked Then
-            exewo &= "-rights=" & gf("This work is licensed to the public under the Creative Commons Attribution-ShareAlike license http://creativecommons.org/licenses/by-sa/4.0/") & " "
-            exewo &= "-usageterms=" & gf("This work is licensed to the public under the Creative Commons Attribution-ShareAlike license http://creativecommons.org/licenses/by-sa/4.0/") & " "
+            exewo &= "-rights=" & gf(crecom) & " "
+            exewo &= "-usageterms=" & gf(crecom) & " "
         End If
         exewo &= gf(foppp)   'Quelle
         exewo &= " -o " & gf(foto)   'Ziel
@@ -382,19 +382,19 @@ Partial Public Class MiriDex
     Sub MoveHorizont()
         Dim i As Integer, x As Integer, y As Integer, j As Integer, k As String
         Dim pb As Integer, pu As Integer
-        Dim col As Color, help(400) As Integer, pixel(6) As Integer
+        Dim col As Color, help(ph) As Integer, pixel(6) As Integer
         Cursor = Cursors.WaitCursor
         Enabled = False
-        For i = 0 To 400
+        For i = 0 To ph
             help(i) = 0
         Next
         ' The scan reads the last committed map, not the working copy.
         j = wmapz - 1
-        For i = 0 To 799
+        For i = 0 To pw - 1
             k = "R"
             ' The first pixel with blue above 20 starts a 6-pixel brightness window below it; in the
             ' bottom six rows there is no room for one.
-            For y = 5 To 399              'Rote Boje suchen
+            For y = 5 To ph - 1              'Rote Boje suchen
                 col = WorkMap(j).GetPixel(i, y)
                 If col.B > 20 And k = "R" And y < 394 Then
                     For x = 1 To 6
@@ -416,7 +416,7 @@ Partial Public Class MiriDex
                     ' column.
                     If pb - pu > 50 Then
                         help(y) = help(y) + 1
-                        y = 400
+                        y = ph
                         k = "G"
                     End If
                 End If
@@ -425,7 +425,7 @@ Partial Public Class MiriDex
         x = 0
         ' The row found in most columns wins, and the shift moves it to row 200, the middle of the
         ' 400-row map.
-        For i = 0 To 400
+        For i = 0 To ph
             If help(i) > x Then
                 y = i
                 x = help(i)
