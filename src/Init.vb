@@ -25,10 +25,6 @@ Module Init
     Public WorkImage As System.Drawing.Image
     Public lang As Integer
     Public maxw As Integer = 6000
-    ''' <summary>
-    ''' maxh is computed once from maxw's initial value: 6000 / 2 = 3000. Assigning maxw later does
-    ''' not update it.
-    ''' </summary>
     Public maxh As Integer = maxw / 2
     ''' <summary>
     ''' msg is indexed (text number, language number). Language columns 1 and 2 are filled, and
@@ -77,10 +73,6 @@ Module Init
     Public himmu As Color = Color.FromArgb(255, 165, 194, 253)
     Public erdo As Color = Color.FromArgb(255, 15, 91, 15)
     Public erdu As Color = Color.FromArgb(255, 81, 11, 11)
-    ''' <summary>
-    ''' Color is a structure, so skyo, skyu, eartho and earthu hold copies. Changing them does not
-    ''' alter himmo, himmu, erdo or erdu.
-    ''' </summary>
     Public skyo As Color = himmo
     Public skyu As Color = himmu
     Public eartho As Color = erdo
@@ -103,9 +95,6 @@ Module Init
         Dim sy As Integer
         Dim el As String
     End Structure
-    ''' <summary>
-    ''' history holds 100 entries, indices 0 to 99.
-    ''' </summary>
     Public history(99) As HIST
     Public wmapz As Integer = 0
     Public WorkMap(maxmaps) As Bitmap
@@ -127,7 +116,6 @@ Module Init
     Public Sub sprache()
         'languages
         Init.msg(0, 0) = "2"
-        ' lmax is 2 here, so the shared loop below fills columns 1 and 2.
         Dim lmax As Integer = Val(Init.msg(0, 0))
         'english ======================================================
         For i = 1 To lmax
@@ -361,8 +349,6 @@ Module Init
         MiriDex.Label20.Text = Init.msg(40, lang)
         MiriDex.Label21.Text = Init.msg(41, lang)
         MiriDex.Label22.Text = Init.msg(42, lang)
-        ' Str puts a leading space before a positive number. With maxh = 3000 the label ends in "
-        ' 3000 px.".
         MiriDex.Label23.Text = Init.msg(43, lang) & Str(maxh) & " px."
         MiriDex.Label24.Text = Init.msg(44, lang)
         MiriDex.Label25.Text = Init.msg(45, lang)
@@ -413,8 +399,6 @@ Module Init
         For i = 1 To Val(Init.msg(0, 0))
             MiriDex.ListLanguage.Items.Add(Init.msg(0, i))
         Next
-        ' lang is one-based and SelectedIndex is zero-based, so lang 1 selects index 0. Values
-        ' below 1 are raised to 1 so the index is never negative.
         If Init.lang < 1 Then Init.lang = 1
         MiriDex.ListLanguage.SelectedIndex = Init.lang - 1
         Init.Flag.busy = False
@@ -492,8 +476,6 @@ Module Init
         subKey = "Software\" & regsoft & "\" & regprog
         regnameGF = Microsoft.Win32.Registry.CurrentUser
         regnameUF = regnameGF.OpenSubKey(subKey)
-        ' Values written by RegistrySave are restored here. The defaults apply only when a value
-        ' has never been stored.
         MiriDex.Top = regnameUF.GetValue("MainFormTop", 10)
         MiriDex.Left = regnameUF.GetValue("MainFormLeft", 10)
         ' -1 is returned only when no Language value is stored yet, and it marks that case.
@@ -501,11 +483,8 @@ Module Init
         If lang < 0 Then deflang = IIf(RegistryCountry() = "de", 2, 1)
         If lang < 0 Then lang = deflang
         MiriDex.Label31.Text = regnameUF.GetValue("EXIFlocation", "???")
-        ' A stored location shorter than 4 characters is replaced by the "???" placeholder, the
-        ' same text used when no value exists.
         If Len(MiriDex.Label31.Text) < 4 Then MiriDex.Label31.Text = "???"
         MiriDex.TextBoxBreite.Text = regnameUF.GetValue("PanoWidth", "6000")
-        ' The check boxes are stored as 0 or 1. On reading, any non-zero value counts as checked.
         onoff = regnameUF.GetValue("DelWork", 0)
         If onoff = 0 Then
             MiriDex.CheckDelWork.Checked = False
@@ -520,8 +499,6 @@ Module Init
         End If
         MiriDex.TextBoxDescr.Text = regnameUF.GetValue("Description", "")
         MiriDex.TextBoxArtist.Text = regnameUF.GetValue("Artist", "")
-        ' CheckRight defaults to 1, so the box is checked on the first run, while DelWork and
-        ' DelOrig default to unchecked.
         onoff = regnameUF.GetValue("CheckRight", 1)
         If onoff = 0 Then
             MiriDex.CheckRight.Checked = False
@@ -532,8 +509,6 @@ Module Init
         MiriDex.TextBox87.Text = regnameUF.GetValue("BlurH", "80")
         MiriDex.TextBox88.Text = regnameUF.GetValue("BlurU", "40")
         MiriDex.TextBox89.Text = regnameUF.GetValue("BlurD", "3")
-        ' These reads have no default, so a missing value comes back as Nothing and is stored as
-        ' 0. Only indices 1 to 4 are persisted; korrform(0) is neither read nor written.
         korrform(1) = regnameUF.GetValue("KoLe")
         korrform(2) = regnameUF.GetValue("KoTo")
         korrform(3) = regnameUF.GetValue("KoWi")
@@ -552,8 +527,6 @@ Module Init
         RegCreate(regsoft, regprog)
         subKey = "Software\" & regsoft & "\" & regprog
         regnameGF = Microsoft.Win32.Registry.CurrentUser
-        ' The True argument opens the key for writing. A key opened read-only makes SetValue throw
-        ' UnauthorizedAccessException.
         regnameUT = regnameGF.OpenSubKey(subKey, True)
         regnameUT.SetValue("MainFormTop", MiriDex.Top)
         regnameUT.SetValue("MainFormLeft", MiriDex.Left)
@@ -575,8 +548,6 @@ Module Init
         regnameUT.SetValue("BlurH", MiriDex.TextBox87.Text)
         regnameUT.SetValue("BlurU", MiriDex.TextBox88.Text)
         regnameUT.SetValue("BlurD", MiriDex.TextBox89.Text)
-        ' Integers are written as DWORD values and text fields as strings. RegistryLoad reads each
-        ' value back with a default of the same kind.
         regnameUT.SetValue("KoLe", korrform(1))
         regnameUT.SetValue("KoTo", korrform(2))
         regnameUT.SetValue("KoWi", korrform(3))

@@ -139,7 +139,6 @@ Partial Public Class MiriDex
         Call ERcounter()
     End Sub
     Sub ERcounter()
-        ' Shows the count as "n / 9"; LTrim drops the space Str puts before the number.
         LabelER.Text = LTrim(Str(blure(0, 0))) & " / 9"
     End Sub
     Private Sub Button42_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button42.Click
@@ -513,8 +512,7 @@ Partial Public Class MiriDex
         Dim i As Integer
         Dim j As Integer
 
-        ' Builds text such as "2: E:x=120,y=80,a=40,b=30, R:..." for the history. Str puts a space
-        ' before positive numbers, which LTrim strips.
+        ' Builds text such as "2: E:x=120,y=80,a=40,b=30, R:..." for the history.
         blurs = LTrim(Str(blure(0, 0))) & ":"
 
         For i = 1 To blure(0, 0)

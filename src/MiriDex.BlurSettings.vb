@@ -202,8 +202,6 @@ Partial Public Class MiriDex
     End Sub
     Sub aktstatus()
         Dim m1 As String
-        ' Str gives a leading space, so wmapz 3 shows as "Bitmap 3". Any Flag.change other than
-        ' "CHAN" or "SAVE" adds no suffix.
         m1 = "Bitmap" + Str(wmapz)
         If Flag.change = "CHAN" Then m1 += " (" + msg(73, lang) + ")"
         If Flag.change = "SAVE" Then m1 += " (" + msg(74, lang) + ")"
@@ -284,8 +282,7 @@ Partial Public Class MiriDex
         ' staytab is cleared only when the last tab is selected. A clamp below then sets it to
         ' this field's number.
         If TabControl.SelectedIndex = TabControl.TabCount - 1 Then Flag.staytab = 0
-        ' Rounds down to an even number, so 45 becomes 44. Text that Val reads as 0 stays 0 and is
-        ' then raised to 4. Str adds a leading space for positive numbers, which LTrim removes.
+        ' Rounds down to an even number, so 45 becomes 44.
         TextBox86.Text = LTrim(Str(2 * Int(Val(TextBox86.Text) / 2)))
         If Val(TextBox86.Text) < 4 Then
             TextBox86.Text = "4"

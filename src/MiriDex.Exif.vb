@@ -64,7 +64,6 @@ Partial Public Class MiriDex
     End Sub
 
     Public Sub ListLanguage_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListLanguage.SelectedIndexChanged
-        ' Changes are ignored while busy. lang is 1-based.
         If Flag.busy Then Exit Sub
         lang = ListLanguage.SelectedIndex + 1
         sprache()
@@ -78,9 +77,6 @@ Partial Public Class MiriDex
     End Sub
 
     Public Sub TextBoxBreite_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxBreite.TextChanged
-        ' Empty text keeps the previous maxw. Val reads only the leading number, so non-numeric
-        ' text gives 0. Height is half the width, so 8000 gives 4000. Only 5300 to 12000 gets
-        ' "(OK.)"; anything else turns red.
         If TextBoxBreite.Text > "" Then maxw = Val(TextBoxBreite.Text)
         maxh = CInt(maxw / 2)
         Label23.Text = msg(43, lang) & Str(maxh) & " px."
@@ -142,7 +138,6 @@ Partial Public Class MiriDex
         Print(1, "ren " & gf(namout) & " " & gf(exiflog) & Chr(10) & Chr(13))
         FileClose(1)
         Shell(gf(exifbat), AppWinStyle.Hide)
-        ' Polls once a second, pumping messages, until the renamed log exists.
         Do
             System.Windows.Forms.Application.DoEvents()
             System.Threading.Thread.Sleep(1000)
@@ -183,8 +178,6 @@ pr:
             If s1 = "GPS Altitude Ref" Then TextBox11.Text = s2
             If s1 = "GPS Altitude" Then TextBox12.Text = s2
             If s1 = "Create Date" Then
-                ' z2 is the 1-based position of the first space. The text before it goes to
-                ' TextBox13 and the text after it to TextBox14.
                 z2 = InStr(s2, " ")
                 TextBox13.Text = RTrim(s2.Substring(0, z2))
                 TextBox14.Text = LTrim(s2.Substring(z2))
@@ -235,7 +228,7 @@ pr:
     End Function
 
     ''' <summary>
-    ''' Counts backslashes in tt. z starts at 0, so the search begins at position 1.
+    ''' Counts backslashes in tt.
     ''' </summary>
     Function slashcnt(ByVal tt As String) As Integer
 

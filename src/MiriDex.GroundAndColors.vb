@@ -307,8 +307,6 @@ Partial Public Class MiriDex
         ' Slider value / 256 gives the scale. For example, +64 gives 1.25 times red, and -128
         ' gives 0.5.
         vaeri.ro = 1 + sender.value / 256
-        ' Str puts a space before positive numbers, which LTrim removes. A "+" is then added so
-        ' the tooltip shows a sign either way.
         Dim s As String = LTrim(Str(sender.Value))
         If sender.Value > 0 Then s = "+" & s
         ToolTip1.SetToolTip(TrackR, msg(51, lang) & " " & s)

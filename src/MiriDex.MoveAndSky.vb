@@ -99,8 +99,6 @@ Partial Public Class MiriDex
         Else
             CheckSun.Checked = False
             sz = msg(27, lang)
-            ' If msg 27 has no vbCr, x is 0 and the label text becomes empty. Otherwise the label
-            ' keeps everything up to and including the vbCr.
             x = InStr(sz, vbCr)
             CheckSun.Text = sz.Substring(0, x)
         End If
@@ -320,7 +318,6 @@ Partial Public Class MiriDex
                     blau = 255 - 255 * (tt - 300) / 60
                     rot = 255
                 Case Else
-                    ' tt outside 0 to 359 stops in the debugger.
                     Debugger.Break()
             End Select
         End If
@@ -337,8 +334,6 @@ Partial Public Class MiriDex
             blau = blau * (100 + th) / 100
         End If
 
-        ' After these comparisons cmax holds the largest and cmin the smallest of the three
-        ' channels.
         cmax = rot
         cmin = rot
         If gruen > cmax Then cmax = gruen
@@ -354,7 +349,6 @@ Partial Public Class MiriDex
         gruen = gruen + (lum - gruen) * ts / -100
         blau = blau + (lum - blau) * ts / -100
 
-        ' Only the upper bound is clamped here.
         If rot > 255 Then rot = 255
         If gruen > 255 Then gruen = 255
         If blau > 255 Then blau = 255

@@ -127,9 +127,6 @@ Partial Public Class MiriDex
                         If todo.Substring(0, 1) = "R" Then blure(i, 5) = 1
                         sy = InStr(todo, "x", CompareMethod.Binary)
                         sx = InStr(sy, todo, ",", CompareMethod.Binary)
-                        ' InStr is 1-based and Substring is 0-based, so start sy + 1 skips the
-                        ' letter and one separator character. Val stops at the comma that the
-                        ' length includes.
                         blure(i, 1) = Val(todo.Substring(sy + 1, sx - sy - 1))
                         sy = InStr(todo, "y", CompareMethod.Binary)
                         sx = InStr(sy, todo, ",", CompareMethod.Binary)
@@ -143,7 +140,6 @@ Partial Public Class MiriDex
                     Next
                     blur(bbmp, bmp)
                 Case Else
-                    ' Stop breaks into the debugger, so only the type codes above may be stored.
                     Stop
             End Select
             ' The divisor is one more than the number of steps, which leaves room on the bar for
@@ -233,8 +229,6 @@ Partial Public Class MiriDex
         ' Any "S" or "W" in the text makes the value negative, for southern latitude or western
         ' longitude.
         If InStr(ti, "S") > 0 Or InStr(ti, "W") > 0 Then d3 = -d3
-        ' Str always writes a decimal point, and LTrim drops the leading blank it puts before
-        ' positive numbers.
         degs = LTrim(Str(d3))
     End Function
 

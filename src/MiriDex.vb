@@ -5,10 +5,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class MiriDex
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Every control field below is Nothing until InitializeComponent assigns it. Any code in the
-    ''' constructor that touches a control must come after this call.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -16,18 +12,11 @@ Partial Public Class MiriDex
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally block makes the base Form release its handle and child controls even if
-        ' disposing the component container throws.
         Try
-            ' The components field starts as Nothing and stays so unless something assigns it.
-            ' Without this check, disposing would throw a NullReferenceException.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
         Finally
-            ' This runs on both paths: disposing is False when the finalizer calls it, and then
-            ' only unmanaged resources may be released. That is why the container above is touched
-            ' only when disposing is True.
             MyBase.Dispose(disposing)
         End Try
     End Sub
@@ -35,11 +24,6 @@ Partial Public Class MiriDex
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Assigning a WithEvents field attaches the Handles clauses that name it, and replacing the
-    ''' instance moves those handlers to the new object. Setting a field to Nothing silently
-    ''' detaches its handlers.
-    ''' </summary>
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolTip2 As System.Windows.Forms.ToolTip
@@ -48,10 +32,6 @@ Partial Public Class MiriDex
     Friend WithEvents ToolTip5 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolTip6 As System.Windows.Forms.ToolTip
     Friend WithEvents ToolTip7 As System.Windows.Forms.ToolTip
-    ''' <summary>
-    ''' Friend fields can be reached from anywhere in the assembly, so a rename here must be matched
-    ''' in every place that uses the name.
-    ''' </summary>
     Friend WithEvents Tab9 As TabPage
     Friend WithEvents TextBoxDescr As TextBox
     Friend WithEvents TextBoxArtist As TextBox
@@ -144,9 +124,5 @@ Partial Public Class MiriDex
     Friend WithEvents ToolTip8 As ToolTip
     Friend WithEvents ToolTip9 As ToolTip
     Friend WithEvents Button5 As Button
-    ''' <summary>
-    ''' Adding this control to the form's Controls collection makes the base Dispose release it. It
-    ''' needs no entry in the Dispose override above.
-    ''' </summary>
     Friend WithEvents ResizeResult As Label
 End Class
