@@ -82,10 +82,10 @@ Public Class Korr
         Button5.Text = msg(115, lang)
         Button6.Text = msg(116, lang)
         Button9.Text = msg(119, lang)
-        Me.Left = Korrform(1)
-        Me.Top = Korrform(2)
-        Me.Width = Korrform(3)
-        Me.Height = Korrform(4)
+        Me.Left = korrform(1)
+        Me.Top = korrform(2)
+        Me.Width = korrform(3)
+        Me.Height = korrform(4)
         lw = LoadImage.Width
         lh = LoadImage.Height
         ko.mi = -1
@@ -103,10 +103,10 @@ Public Class Korr
         HScrollB.Value = HScrollB.Maximum / 2
     End Sub
     Private Sub Korr_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Korrform(1) = Me.Left
-        Korrform(2) = Me.Top
-        Korrform(3) = Me.Width
-        Korrform(4) = Me.Height
+        korrform(1) = Me.Left
+        korrform(2) = Me.Top
+        korrform(3) = Me.Width
+        korrform(4) = Me.Height
         MiriDex.load3()
     End Sub
 
@@ -130,10 +130,10 @@ Public Class Korr
         VScrollB.Maximum = lh * zoom - KorrPic.Height
         KorrButtonPanel.Left = KorrPic.Width + 24
         KorrButtonPanel.Height = Me.Height - 45
-        Korrform(1) = Me.Left
-        Korrform(2) = Me.Top
-        Korrform(3) = Me.Width
-        Korrform(4) = Me.Height
+        korrform(1) = Me.Left
+        korrform(2) = Me.Top
+        korrform(3) = Me.Width
+        korrform(4) = Me.Height
         KorrPaint()
     End Sub
     Sub KorrZahl(ByVal d As Integer)

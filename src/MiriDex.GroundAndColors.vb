@@ -208,11 +208,11 @@ Partial Public Class MiriDex
     End Sub
     Private Sub Button59_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button59.Click
         ' Records the ground-fill settings under type "G" in entry wmapz, and stores wmapz in
-        ' History(0).ro.
-        History(wmapz).td = "G"
-        History(wmapz).co = himmel.ho : History(wmapz).cu = himmel.hu
-        History(wmapz).fo = himmel.fo : History(wmapz).fu = himmel.fu
-        History(wmapz).he = himmel.eh : History(0).ro = wmapz
+        ' history(0).ro.
+        history(wmapz).td = "G"
+        history(wmapz).co = himmel.ho : history(wmapz).cu = himmel.hu
+        history(wmapz).fo = himmel.fo : history(wmapz).fu = himmel.fu
+        history(wmapz).he = himmel.eh : history(0).ro = wmapz
         erdfarb(WorkMap(wmapz - 1), WorkMap(wmapz))
         Button59.Enabled = False
         Flag.change = "SAVE"

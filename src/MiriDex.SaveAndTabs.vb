@@ -1,4 +1,4 @@
-Imports System.drawing ' für PointF
+Imports System.Drawing ' für PointF
 Imports System.Drawing.Imaging
 Imports System.Math
 Imports System.Runtime.InteropServices
@@ -59,7 +59,7 @@ Partial Public Class MiriDex
             gr.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             gr.SmoothingMode = Drawing2D.SmoothingMode.HighQuality ' smoothing (standard int'polation
             ' Any band the vertical shift leaves uncovered stays black.
-            gr.Clear(color.Black)
+            gr.Clear(Color.Black)
             ' A second copy, one full width to the left or right, fills the gap the shift opens,
             ' so the 360° panorama wraps round.
             If sx > 0 Then
@@ -235,33 +235,33 @@ Partial Public Class MiriDex
     'Menüauswahl
     '-----------
     Private Sub TabControl_Click(sender As Object, e As EventArgs) Handles TabControl.Click
-        If TabControl.SelectedIndex = flag.currtab Then Return
+        If TabControl.SelectedIndex = Flag.currtab Then Return
         ' While staytab is set, the last tab is forced, with the field that matches the state
         ' focused.
-        If flag.staytab = 1 Then
+        If Flag.staytab = 1 Then
             TabControl.SelectedIndex = TabControl.TabCount - 1
             TextBox86.Focus()
             Return
         End If
-        If flag.staytab = 2 Then
+        If Flag.staytab = 2 Then
             TabControl.SelectedIndex = TabControl.TabCount - 1
             TextBox87.Focus()
             Return
         End If
-        If flag.staytab = 3 Then
+        If Flag.staytab = 3 Then
             TabControl.SelectedIndex = TabControl.TabCount - 1
             TextBox88.Focus()
             Return
         End If
-        If flag.staytab = 4 Then
+        If Flag.staytab = 4 Then
             TabControl.SelectedIndex = TabControl.TabCount - 1
             TextBox89.Focus()
             Return
         End If
         ' The tab has already switched by now. The panel asks first, and StayButton puts
-        ' flag.currtab back.
-        If flag.change = "CHAN" And TabControl.SelectedIndex <> flag.currtab Then
-            flag.errorstat = 1
+        ' Flag.currtab back.
+        If Flag.change = "CHAN" And TabControl.SelectedIndex <> Flag.currtab Then
+            Flag.errorstat = 1
             ErrorLabel.Text = msg(70, lang) 'Im Bearbeitungsgang gibt es noch ungesicherte Veränderungen!
             DiscButton.Text = msg(71, lang)
             StayButton.Text = msg(72, lang)
@@ -282,9 +282,9 @@ Partial Public Class MiriDex
     Sub TabChange()
         ' Saved changes on tabs 1, 2 and 3 are committed before the tab's reset throws away the
         ' working copy; the Blur tab's OK commits its own.
-        If flag.change = "SAVE" And flag.currtab = 1 Then nextbitmap()
-        If flag.change = "SAVE" And flag.currtab = 2 Then nextbitmap()
-        If flag.change = "SAVE" And flag.currtab = 3 Then nextbitmap()
+        If Flag.change = "SAVE" And Flag.currtab = 1 Then nextbitmap()
+        If Flag.change = "SAVE" And Flag.currtab = 2 Then nextbitmap()
+        If Flag.change = "SAVE" And Flag.currtab = 3 Then nextbitmap()
         If TabControl.SelectedTab.Name = "Tab8" Then
             ToDoList.Items.Clear()
             Dim todo As String, Ti As Integer = 0
@@ -340,7 +340,7 @@ Partial Public Class MiriDex
         ' Tabs 1 to 5 need a loaded photo and fall back to tab 0 without one. currtab is set after
         ' this fallback.
         If tabi > 0 And tabi < 6 And fo = "" Then TabControl.SelectedIndex = 0
-        flag.currtab = TabControl.SelectedIndex
+        Flag.currtab = TabControl.SelectedIndex
         If TabControl.SelectedIndex = 1 Then
             Reset1()
             RadioH.Checked = True
@@ -428,10 +428,10 @@ Partial Public Class MiriDex
         shift.yv = 200 - y
         Cursor = Cursors.Default
         Enabled = True
-        flag.conv = 2
+        Flag.conv = 2
         Button10.Enabled = True
         Button19.Enabled = True
-        flag.change = "CHAN"
+        Flag.change = "CHAN"
         aktstatus()
         Display1()
     End Sub
@@ -449,15 +449,15 @@ Partial Public Class MiriDex
         System.Diagnostics.Process.Start(search)
     End Sub
     Private Sub StayButton_Click(sender As Object, e As EventArgs) Handles StayButton.Click
-        TabControl.SelectedIndex = flag.currtab
-        flag.errorstat = 0
+        TabControl.SelectedIndex = Flag.currtab
+        Flag.errorstat = 0
         ErrorPanel.Visible = False
         TabControl.Visible = True
     End Sub
     Private Sub DiscButton_Click(sender As Object, e As EventArgs) Handles DiscButton.Click
-        flag.change = ""
+        Flag.change = ""
         aktstatus()
-        flag.errorstat = 0
+        Flag.errorstat = 0
         ErrorPanel.Visible = False
         TabControl.Visible = True
         TabChange()
@@ -466,7 +466,7 @@ Partial Public Class MiriDex
     'Reset bei Tab Wechsel
     '---------------------
     Sub Reset()
-        If fo = "" Or flag.imgload = False Then
+        If fo = "" Or Flag.imgload = False Then
             Stop 'darf nicht passieren
         Else
             ' The working map is overwritten with the last committed one, which drops unsaved
@@ -477,7 +477,7 @@ Partial Public Class MiriDex
             End Using
         End If
 
-        flag.change = "" 'hier überhaupt nicht kommentieren, da sonst beim Hin- und Herschalten der Tabs immer der Hinweis-
+        Flag.change = "" 'hier überhaupt nicht kommentieren, da sonst beim Hin- und Herschalten der Tabs immer der Hinweis-
         ' Previous changes will be lost kommt
         aktstatus()
         StatusBitmap.Text = "Bitmap" & Str(wmapz)
@@ -537,37 +537,37 @@ Partial Public Class MiriDex
     Private Sub Foto1_MouseDown(sender As Object, e As MouseEventArgs) Handles Foto1.MouseDown
         If fo = "" Then Return
         ' Only one drag runs at a time, and the radio buttons choose its axis.
-        If flag.movehv = "" Then
+        If Flag.movehv = "" Then
             shift.xm = e.X
             shift.ym = e.Y
             If RadioH.Checked Then
-                flag.movehv = "H"
+                Flag.movehv = "H"
                 Foto1.Cursor = Cursors.SizeWE
             End If
             If RadioV.Checked Then
-                flag.movehv = "V"
+                Flag.movehv = "V"
                 Foto1.Cursor = Cursors.SizeNS
             End If
         End If
     End Sub
     Private Sub Foto1_MouseUp(sender As Object, e As MouseEventArgs) Handles Foto1.MouseUp
-        If flag.movehv = "" Then Return
-        If flag.movehv = "H" Then
+        If Flag.movehv = "" Then Return
+        If Flag.movehv = "H" Then
             ' The offset from this drag is added to the stored total, and the drag value is
             ' cleared.
             shift.xv += shift.xp
             shift.xp = 0
         End If
-        If flag.movehv = "V" Then
+        If Flag.movehv = "V" Then
             shift.yv += shift.yp
             shift.yp = 0
         End If
-        flag.movehv = ""
-        flag.conv = 2
+        Flag.movehv = ""
+        Flag.conv = 2
         Foto1.Cursor = Cursors.SizeAll
         Button10.Enabled = True
         Button19.Enabled = True
-        flag.change = "CHAN"
+        Flag.change = "CHAN"
         aktstatus()
         Display1()
     End Sub
