@@ -1,5 +1,5 @@
-' Jobs 7 and 12 to 20: the edit tabs, the unsaved-change guard, the ToDo list and the replay of
-' every recorded step in the saved panorama.
+' The edit tabs, the unsaved-change guard, the ToDo list and the replay of every recorded step in
+' the saved panorama.
 Public Class EditTests
     Implements IDisposable
 

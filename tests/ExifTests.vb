@@ -1,4 +1,4 @@
-' Jobs 4 and 8 to 11: ExifTool location, read EXIF, select panorama, manipulate EXIF, save panorama.
+' ExifTool location, read EXIF, select panorama, manipulate EXIF, save panorama.
 Public Class ExifTests
     Implements IDisposable
 

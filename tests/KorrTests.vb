@@ -1,4 +1,4 @@
-' Jobs 21 to 25: the window that corrects stitching mistakes.
+' The window that corrects stitching mistakes.
 Public Class KorrTests
     Implements IDisposable
 

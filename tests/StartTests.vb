@@ -1,4 +1,4 @@
-' Jobs 1 to 3, 5 and 6: start, stored settings, language, panorama width, blur settings.
+' Start, stored settings, language, panorama width, blur settings.
 Public Class StartTests
     Implements IDisposable
 
