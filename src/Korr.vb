@@ -1,7 +1,5 @@
-Imports System.Object
 Imports System.Windows.Forms
 Imports System.Drawing.Drawing2D
-Imports System.Environment
 
 Public Class Korr
     ''' <summary>
@@ -174,7 +172,7 @@ Public Class Korr
             ' ob–un, un–ru), each redrawn with its mi edge lowered: by kr for the middle strip,
             ' kr/2 for the outer ones. The re edge stays put. Every strip must be at least 1 px
             ' high and wide, which the drag clamps keep.
-            If koz.kr Then ' kroopla rechts
+            If koz.kr Then ' Biegung rechts
                 Dim pa1 As New Bitmap(koz.re - koz.mi, koz.ob - koz.ro)
                 Dim pa2 As New Bitmap(koz.re - koz.mi, koz.un - koz.ob)
                 Dim pa3 As New Bitmap(koz.re - koz.mi, koz.ru - koz.un)
@@ -216,7 +214,7 @@ Public Class Korr
                 pa3.Dispose()
             End If
             ' Same preview for the li–mi half; here the li edge stays and the mi edge moves by kl.
-            If koz.kl Then ' kroopla links
+            If koz.kl Then ' Biegung links
                 Dim pa1 As New Bitmap(koz.mi - koz.li, koz.ob - koz.ro)
                 Dim pa2 As New Bitmap(koz.mi - koz.li, koz.un - koz.ob)
                 Dim pa3 As New Bitmap(koz.mi - koz.li, koz.ru - koz.un)
