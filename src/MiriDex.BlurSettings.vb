@@ -6,8 +6,6 @@ Imports System.Runtime.InteropServices.Marshal
 Partial Public Class MiriDex
     Inherits System.Windows.Forms.Form
 
-#Region " Windows-Formularvorlagen-Code "
-
     Public Sub blur2(ByVal Orig As Bitmap, ByVal Ziel As Bitmap, ByVal enr As Integer)
         Dim m1 As Integer
         Dim m2 As Integer
@@ -356,7 +354,5 @@ Partial Public Class MiriDex
         ' Mono passes a plain CancelEventArgs here; TryCast hands on Nothing then.
         PanoExif_FormClosing(sender, TryCast(e, System.Windows.Forms.FormClosingEventArgs))
     End Sub
-
-#End Region
 
 End Class
