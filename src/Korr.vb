@@ -841,7 +841,7 @@ Public Class Korr
         Dim pa0 As New Bitmap(ko.re - ko.li, ko.ru - ko.ro)
         Dim aa(2) As PointF
         Dim hh As Single
-        Dim i, zt As Integer
+        Dim zt As Integer
         Dim z As zerrung
         Me.Cursor = Cursors.WaitCursor
         KorrPic.Cursor = Cursors.WaitCursor

@@ -85,7 +85,7 @@ Partial Public Class MiriDex
 
     Public Sub Display1()
         Dim b, w As Integer
-        Dim x, y As Integer
+        Dim x As Integer
         Dim sunx As Single
         Dim fnt As New Font("arial", 20)
 
